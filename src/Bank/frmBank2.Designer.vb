@@ -1,0 +1,451 @@
+Namespace Bank
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmBank2
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmBank2))
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.TEXT8 = New System.Windows.Forms.TextBox
+        Me.TEXT5 = New System.Windows.Forms.TextBox
+        Me.TEXT7 = New System.Windows.Forms.TextBox
+        Me.TEXT9 = New System.Windows.Forms.TextBox
+        Me.TEXT1 = New System.Windows.Forms.TextBox
+        Me.TEXT4 = New System.Windows.Forms.ComboBox
+        Me.TEXT2 = New System.Windows.Forms.ComboBox
+        Me.ADDBUTTON = New System.Windows.Forms.Button
+        Me.PRINTBUTTON = New System.Windows.Forms.Button
+        Me.BUTTONCANCEL = New System.Windows.Forms.Button
+        Me.EDITBUTTON = New System.Windows.Forms.Button
+        Me.RECORDSLABEL = New System.Windows.Forms.Label
+        Me.LASTBUTTON = New System.Windows.Forms.Button
+        Me.PREVIOUSBUTTON = New System.Windows.Forms.Button
+        Me.NEXTBUTTON = New System.Windows.Forms.Button
+        Me.FIRSTBUTTON = New System.Windows.Forms.Button
+        Me.DELETEBUTTON = New System.Windows.Forms.Button
+        Me.SAVEBUTTON = New System.Windows.Forms.Button
+        Me.TreeView1 = New System.Windows.Forms.TreeView
+        Me.TEXT3 = New System.Windows.Forms.DateTimePicker
+        Me.TEXT6 = New System.Windows.Forms.ComboBox
+        Me.SuspendLayout()
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(7, 15)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(67, 19)
+        Me.Label9.TabIndex = 397
+        Me.Label9.Text = "كود العملية"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(7, 225)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(91, 19)
+        Me.Label7.TabIndex = 396
+        Me.Label7.Text = "المبلغ بالأحرف "
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label8.Location = New System.Drawing.Point(7, 199)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(86, 19)
+        Me.Label8.TabIndex = 395
+        Me.Label8.Text = "المبلغ بالأرقام "
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.Location = New System.Drawing.Point(7, 173)
+        Me.Label6.Name = "Label6"
+        Me.Label6.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.Label6.Size = New System.Drawing.Size(53, 19)
+        Me.Label6.TabIndex = 394
+        Me.Label6.Text = " المودع "
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(7, 147)
+        Me.Label5.Name = "Label5"
+        Me.Label5.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.Label5.Size = New System.Drawing.Size(49, 19)
+        Me.Label5.TabIndex = 393
+        Me.Label5.Text = " العميل "
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(7, 121)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(57, 19)
+        Me.Label4.TabIndex = 392
+        Me.Label4.Text = " الحساب "
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(7, 69)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(49, 19)
+        Me.Label3.TabIndex = 391
+        Me.Label3.Text = "التاريخ "
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(7, 94)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(46, 19)
+        Me.Label2.TabIndex = 390
+        Me.Label2.Text = " الفرع "
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(7, 41)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(77, 19)
+        Me.Label1.TabIndex = 389
+        Me.Label1.Text = "نوع العملية  "
+        '
+        'TEXT8
+        '
+        Me.TEXT8.Location = New System.Drawing.Point(98, 197)
+        Me.TEXT8.Name = "TEXT8"
+        Me.TEXT8.Size = New System.Drawing.Size(342, 26)
+        Me.TEXT8.TabIndex = 7
+        Me.TEXT8.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'TEXT5
+        '
+        Me.TEXT5.Location = New System.Drawing.Point(98, 118)
+        Me.TEXT5.Name = "TEXT5"
+        Me.TEXT5.Size = New System.Drawing.Size(342, 26)
+        Me.TEXT5.TabIndex = 4
+        Me.TEXT5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'TEXT7
+        '
+        Me.TEXT7.Location = New System.Drawing.Point(98, 171)
+        Me.TEXT7.Name = "TEXT7"
+        Me.TEXT7.Size = New System.Drawing.Size(342, 26)
+        Me.TEXT7.TabIndex = 6
+        Me.TEXT7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'TEXT9
+        '
+        Me.TEXT9.Location = New System.Drawing.Point(98, 223)
+        Me.TEXT9.Name = "TEXT9"
+        Me.TEXT9.Size = New System.Drawing.Size(342, 26)
+        Me.TEXT9.TabIndex = 8
+        Me.TEXT9.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'TEXT1
+        '
+        Me.TEXT1.Enabled = False
+        Me.TEXT1.Location = New System.Drawing.Point(98, 12)
+        Me.TEXT1.Name = "TEXT1"
+        Me.TEXT1.Size = New System.Drawing.Size(342, 26)
+        Me.TEXT1.TabIndex = 0
+        Me.TEXT1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'TEXT4
+        '
+        Me.TEXT4.FormattingEnabled = True
+        Me.TEXT4.Location = New System.Drawing.Point(98, 91)
+        Me.TEXT4.Name = "TEXT4"
+        Me.TEXT4.Size = New System.Drawing.Size(342, 27)
+        Me.TEXT4.TabIndex = 3
+        '
+        'TEXT2
+        '
+        Me.TEXT2.FormattingEnabled = True
+        Me.TEXT2.Location = New System.Drawing.Point(98, 38)
+        Me.TEXT2.Name = "TEXT2"
+        Me.TEXT2.Size = New System.Drawing.Size(342, 27)
+        Me.TEXT2.TabIndex = 1
+        '
+        'ADDBUTTON
+        '
+        Me.ADDBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.ADDBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.ADDBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.ADDBUTTON.Location = New System.Drawing.Point(348, 295)
+        Me.ADDBUTTON.Name = "ADDBUTTON"
+        Me.ADDBUTTON.Size = New System.Drawing.Size(72, 32)
+        Me.ADDBUTTON.TabIndex = 469
+        Me.ADDBUTTON.Text = "اضافة"
+        Me.ADDBUTTON.UseVisualStyleBackColor = False
+        '
+        'PRINTBUTTON
+        '
+        Me.PRINTBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.PRINTBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.PRINTBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.PRINTBUTTON.Location = New System.Drawing.Point(708, 295)
+        Me.PRINTBUTTON.Name = "PRINTBUTTON"
+        Me.PRINTBUTTON.Size = New System.Drawing.Size(72, 32)
+        Me.PRINTBUTTON.TabIndex = 468
+        Me.PRINTBUTTON.Text = "طباعة"
+        Me.PRINTBUTTON.UseVisualStyleBackColor = False
+        '
+        'BUTTONCANCEL
+        '
+        Me.BUTTONCANCEL.BackColor = System.Drawing.Color.Transparent
+        Me.BUTTONCANCEL.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.BUTTONCANCEL.ForeColor = System.Drawing.Color.Black
+        Me.BUTTONCANCEL.Location = New System.Drawing.Point(564, 295)
+        Me.BUTTONCANCEL.Name = "BUTTONCANCEL"
+        Me.BUTTONCANCEL.Size = New System.Drawing.Size(72, 32)
+        Me.BUTTONCANCEL.TabIndex = 467
+        Me.BUTTONCANCEL.Text = "الغاء"
+        Me.BUTTONCANCEL.UseVisualStyleBackColor = False
+        '
+        'EDITBUTTON
+        '
+        Me.EDITBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.EDITBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.EDITBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.EDITBUTTON.Location = New System.Drawing.Point(492, 295)
+        Me.EDITBUTTON.Name = "EDITBUTTON"
+        Me.EDITBUTTON.Size = New System.Drawing.Size(72, 32)
+        Me.EDITBUTTON.TabIndex = 466
+        Me.EDITBUTTON.Text = "تعديل"
+        Me.EDITBUTTON.UseVisualStyleBackColor = False
+        '
+        'RECORDSLABEL
+        '
+        Me.RECORDSLABEL.BackColor = System.Drawing.Color.Pink
+        Me.RECORDSLABEL.ForeColor = System.Drawing.Color.Black
+        Me.RECORDSLABEL.Location = New System.Drawing.Point(523, 257)
+        Me.RECORDSLABEL.Name = "RECORDSLABEL"
+        Me.RECORDSLABEL.Size = New System.Drawing.Size(176, 32)
+        Me.RECORDSLABEL.TabIndex = 465
+        Me.RECORDSLABEL.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'LASTBUTTON
+        '
+        Me.LASTBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.LASTBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LASTBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.LASTBUTTON.Location = New System.Drawing.Point(739, 257)
+        Me.LASTBUTTON.Name = "LASTBUTTON"
+        Me.LASTBUTTON.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.LASTBUTTON.Size = New System.Drawing.Size(40, 32)
+        Me.LASTBUTTON.TabIndex = 464
+        Me.LASTBUTTON.Text = "| <"
+        Me.LASTBUTTON.UseVisualStyleBackColor = False
+        '
+        'PREVIOUSBUTTON
+        '
+        Me.PREVIOUSBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.PREVIOUSBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.PREVIOUSBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.PREVIOUSBUTTON.Location = New System.Drawing.Point(483, 257)
+        Me.PREVIOUSBUTTON.Name = "PREVIOUSBUTTON"
+        Me.PREVIOUSBUTTON.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.PREVIOUSBUTTON.Size = New System.Drawing.Size(40, 32)
+        Me.PREVIOUSBUTTON.TabIndex = 463
+        Me.PREVIOUSBUTTON.Text = "> "
+        Me.PREVIOUSBUTTON.UseVisualStyleBackColor = False
+        '
+        'NEXTBUTTON
+        '
+        Me.NEXTBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.NEXTBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.NEXTBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.NEXTBUTTON.Location = New System.Drawing.Point(699, 257)
+        Me.NEXTBUTTON.Name = "NEXTBUTTON"
+        Me.NEXTBUTTON.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.NEXTBUTTON.Size = New System.Drawing.Size(40, 32)
+        Me.NEXTBUTTON.TabIndex = 462
+        Me.NEXTBUTTON.Text = " <"
+        Me.NEXTBUTTON.UseVisualStyleBackColor = False
+        '
+        'FIRSTBUTTON
+        '
+        Me.FIRSTBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.FIRSTBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.FIRSTBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.FIRSTBUTTON.Location = New System.Drawing.Point(443, 257)
+        Me.FIRSTBUTTON.Name = "FIRSTBUTTON"
+        Me.FIRSTBUTTON.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.FIRSTBUTTON.Size = New System.Drawing.Size(40, 32)
+        Me.FIRSTBUTTON.TabIndex = 461
+        Me.FIRSTBUTTON.Text = "> |"
+        Me.FIRSTBUTTON.UseVisualStyleBackColor = False
+        '
+        'DELETEBUTTON
+        '
+        Me.DELETEBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.DELETEBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.DELETEBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.DELETEBUTTON.Location = New System.Drawing.Point(636, 295)
+        Me.DELETEBUTTON.Name = "DELETEBUTTON"
+        Me.DELETEBUTTON.Size = New System.Drawing.Size(72, 32)
+        Me.DELETEBUTTON.TabIndex = 460
+        Me.DELETEBUTTON.Text = "حذف"
+        Me.DELETEBUTTON.UseVisualStyleBackColor = False
+        '
+        'SAVEBUTTON
+        '
+        Me.SAVEBUTTON.BackColor = System.Drawing.Color.Transparent
+        Me.SAVEBUTTON.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.SAVEBUTTON.ForeColor = System.Drawing.Color.Black
+        Me.SAVEBUTTON.Location = New System.Drawing.Point(420, 295)
+        Me.SAVEBUTTON.Name = "SAVEBUTTON"
+        Me.SAVEBUTTON.Size = New System.Drawing.Size(72, 32)
+        Me.SAVEBUTTON.TabIndex = 459
+        Me.SAVEBUTTON.Text = "حفظ "
+        Me.SAVEBUTTON.UseVisualStyleBackColor = False
+        '
+        'TreeView1
+        '
+        Me.TreeView1.BackColor = System.Drawing.Color.Pink
+        Me.TreeView1.Location = New System.Drawing.Point(446, 12)
+        Me.TreeView1.Name = "TreeView1"
+        Me.TreeView1.RightToLeftLayout = True
+        Me.TreeView1.Size = New System.Drawing.Size(332, 236)
+        Me.TreeView1.TabIndex = 458
+        '
+        'TEXT3
+        '
+        Me.TEXT3.CalendarMonthBackground = System.Drawing.Color.Pink
+        Me.TEXT3.CalendarTitleBackColor = System.Drawing.Color.Pink
+        Me.TEXT3.CalendarTitleForeColor = System.Drawing.Color.Black
+        Me.TEXT3.CalendarTrailingForeColor = System.Drawing.Color.Black
+        Me.TEXT3.CustomFormat = "dd/MM/yyyy"
+        Me.TEXT3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.TEXT3.Location = New System.Drawing.Point(98, 65)
+        Me.TEXT3.Name = "TEXT3"
+        Me.TEXT3.RightToLeftLayout = True
+        Me.TEXT3.Size = New System.Drawing.Size(342, 26)
+        Me.TEXT3.TabIndex = 2
+        Me.TEXT3.Value = New Date(2005, 12, 28, 0, 0, 0, 0)
+        '
+        'TEXT6
+        '
+        Me.TEXT6.FormattingEnabled = True
+        Me.TEXT6.Location = New System.Drawing.Point(98, 144)
+        Me.TEXT6.Name = "TEXT6"
+        Me.TEXT6.Size = New System.Drawing.Size(342, 27)
+        Me.TEXT6.TabIndex = 5
+        '
+        'frmBank2
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(10.0!, 19.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(790, 339)
+        Me.Controls.Add(Me.TEXT6)
+        Me.Controls.Add(Me.TEXT3)
+        Me.Controls.Add(Me.TEXT8)
+        Me.Controls.Add(Me.TEXT5)
+        Me.Controls.Add(Me.TEXT7)
+        Me.Controls.Add(Me.TEXT9)
+        Me.Controls.Add(Me.TEXT1)
+        Me.Controls.Add(Me.TEXT4)
+        Me.Controls.Add(Me.TEXT2)
+        Me.Controls.Add(Me.ADDBUTTON)
+        Me.Controls.Add(Me.PRINTBUTTON)
+        Me.Controls.Add(Me.BUTTONCANCEL)
+        Me.Controls.Add(Me.EDITBUTTON)
+        Me.Controls.Add(Me.RECORDSLABEL)
+        Me.Controls.Add(Me.LASTBUTTON)
+        Me.Controls.Add(Me.PREVIOUSBUTTON)
+        Me.Controls.Add(Me.NEXTBUTTON)
+        Me.Controls.Add(Me.FIRSTBUTTON)
+        Me.Controls.Add(Me.DELETEBUTTON)
+        Me.Controls.Add(Me.SAVEBUTTON)
+        Me.Controls.Add(Me.TreeView1)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.MaximizeBox = False
+        Me.Name = "frmEgyBank2"
+        Me.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.RightToLeftLayout = True
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "حسابات التوفير و الجارية"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TEXT8 As System.Windows.Forms.TextBox
+    Friend WithEvents TEXT5 As System.Windows.Forms.TextBox
+    Friend WithEvents TEXT7 As System.Windows.Forms.TextBox
+    Friend WithEvents TEXT9 As System.Windows.Forms.TextBox
+    Friend WithEvents TEXT1 As System.Windows.Forms.TextBox
+    Friend WithEvents TEXT4 As System.Windows.Forms.ComboBox
+    Friend WithEvents TEXT2 As System.Windows.Forms.ComboBox
+    Friend WithEvents ADDBUTTON As System.Windows.Forms.Button
+    Friend WithEvents PRINTBUTTON As System.Windows.Forms.Button
+    Friend WithEvents BUTTONCANCEL As System.Windows.Forms.Button
+    Friend WithEvents EDITBUTTON As System.Windows.Forms.Button
+    Friend WithEvents RECORDSLABEL As System.Windows.Forms.Label
+    Friend WithEvents LASTBUTTON As System.Windows.Forms.Button
+    Friend WithEvents PREVIOUSBUTTON As System.Windows.Forms.Button
+    Friend WithEvents NEXTBUTTON As System.Windows.Forms.Button
+    Friend WithEvents FIRSTBUTTON As System.Windows.Forms.Button
+    Friend WithEvents DELETEBUTTON As System.Windows.Forms.Button
+    Friend WithEvents SAVEBUTTON As System.Windows.Forms.Button
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents TEXT3 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents TEXT6 As System.Windows.Forms.ComboBox
+End Class
+End Namespace

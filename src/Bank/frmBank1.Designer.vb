@@ -489,5 +489,8 @@ Partial Class frmBank1
     Friend WithEvents TEXT3 As System.Windows.Forms.TextBox
     Friend WithEvents TEXT12 As System.Windows.Forms.CheckBox
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents SqlConnection1 As New System.Data.SqlClient.SqlConnection
+    Friend WithEvents SqlDataAdapter1 As New System.Data.SqlClient.SqlDataAdapter
+    Friend WithEvents ds As New System.Data.DataSet
 End Class
 End Namespace

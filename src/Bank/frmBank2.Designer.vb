@@ -445,6 +445,9 @@ Partial Class frmBank2
     Friend WithEvents DELETEBUTTON As System.Windows.Forms.Button
     Friend WithEvents SAVEBUTTON As System.Windows.Forms.Button
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents SqlConnection1 As New System.Data.SqlClient.SqlConnection
+    Friend WithEvents SqlDataAdapter1 As New System.Data.SqlClient.SqlDataAdapter
+    Friend WithEvents ds As New System.Data.DataSet
     Friend WithEvents TEXT3 As System.Windows.Forms.DateTimePicker
     Friend WithEvents TEXT6 As System.Windows.Forms.ComboBox
 End Class

@@ -426,6 +426,9 @@ Partial Class frmBank3
     Friend WithEvents DELETEBUTTON As System.Windows.Forms.Button
     Friend WithEvents SAVEBUTTON As System.Windows.Forms.Button
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents SqlConnection1 As New System.Data.SqlClient.SqlConnection
+    Friend WithEvents SqlDataAdapter1 As New System.Data.SqlClient.SqlDataAdapter
+    Friend WithEvents ds As New System.Data.DataSet
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label

@@ -554,6 +554,9 @@ Partial Class frmBank4
     Friend WithEvents DELETEBUTTON As System.Windows.Forms.Button
     Friend WithEvents SAVEBUTTON As System.Windows.Forms.Button
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents SqlConnection1 As New System.Data.SqlClient.SqlConnection
+    Friend WithEvents SqlDataAdapter1 As New System.Data.SqlClient.SqlDataAdapter
+    Friend WithEvents ds As New System.Data.DataSet
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label

@@ -22,3 +22,11 @@ CREATE TABLE TUSERS (
     USERNAME NVARCHAR(50) PRIMARY KEY, USERPASS NVARCHAR(50) NOT NULL,
     BUTTON1 INT NOT NULL, BUTTON2 INT NOT NULL, BUTTON3 INT NOT NULL)
 GO
+-- Payment program: the people paid, by name and bank account.
+CREATE TABLE B_Info_RY (ID INT IDENTITY(1,1) PRIMARY KEY, c_Name NVARCHAR(50) NOT NULL, c_Code NVARCHAR(50))
+GO
+-- Payment program: departments for the department picker, and their sort order.
+CREATE TABLE V_UF_Dep (c_Code NVARCHAR(50) PRIMARY KEY, c_Name NVARCHAR(100))
+GO
+CREATE TABLE B_Info_DepIndex (c_Code NVARCHAR(50) PRIMARY KEY, i_Index INT)
+GO

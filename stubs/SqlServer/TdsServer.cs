@@ -49,7 +49,7 @@ static class TdsServer
         }
     }
 
-    // Opens the database's SQLite file, with ERP databases named in multi-part names attached.
+    // Opens the database's SQLite file.
     internal static SqliteConnection Open(string database)
     {
         var conn = new SqliteConnection("Pooling=False;Data Source=" + Path.Combine(dataDir, database + ".db"));
@@ -57,18 +57,24 @@ static class TdsServer
         conn.CreateFunction("right", (string s, int n) => s == null ? null : s.Length <= n ? s : s.Substring(s.Length - n));
         conn.CreateFunction("datediff_day", (string a, string b) =>
             a == null || b == null ? (long?)null : (long)(ParseDate(b).Date - ParseDate(a).Date).TotalDays);
-        foreach (string file in Directory.GetFiles(dataDir, "*.db"))
-        {
-            string name = Path.GetFileNameWithoutExtension(file);
-            if (!name.Equals(database, StringComparison.OrdinalIgnoreCase))
-            {
-                using var attach = conn.CreateCommand();
-                attach.CommandText = "ATTACH DATABASE @f AS [" + name + "]";
-                attach.Parameters.AddWithValue("@f", file);
-                attach.ExecuteNonQuery();
-            }
-        }
         return conn;
+    }
+
+    // Attaches the other databases that the translated SQL names as [database].table.
+    internal static void AttachNamed(SqliteConnection conn, string sql)
+    {
+        foreach (Match m in Regex.Matches(sql, @"\[(\w+)\]\.\w"))
+        {
+            string file = Path.Combine(dataDir, m.Groups[1].Value + ".db");
+            using var attached = conn.CreateCommand();
+            attached.CommandText = "SELECT COUNT(*) FROM pragma_database_list WHERE name = @n";
+            attached.Parameters.AddWithValue("@n", m.Groups[1].Value);
+            if (!File.Exists(file) || (long)attached.ExecuteScalar() > 0) continue;
+            using var attach = conn.CreateCommand();
+            attach.CommandText = "ATTACH DATABASE @f AS [" + m.Groups[1].Value + "]";
+            attach.Parameters.AddWithValue("@f", file);
+            attach.ExecuteNonQuery();
+        }
     }
 
     internal static DateTime ParseDate(string s)
@@ -247,6 +253,7 @@ class Session
         {
             using var cmd = db.CreateCommand();
             cmd.CommandText = TdsServer.Translate(sql);
+            TdsServer.AttachNamed(db, cmd.CommandText);
             foreach (var p in ps)
                 if (Regex.IsMatch(cmd.CommandText, Regex.Escape(p.ParameterName) + @"\b", RegexOptions.IgnoreCase))
                     cmd.Parameters.Add(p);

@@ -81,7 +81,6 @@ static class TdsServer
     {
         if (DateTime.TryParseExact(s, new[] { "yyyy-MM-dd HH:mm:ss.FFFFFFF", "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd" },
                 CultureInfo.InvariantCulture, DateTimeStyles.None, out DateTime d)) return d;
-        if (DateTime.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, out d)) return d;
         return DateTime.Parse(s, CultureInfo.InvariantCulture);
     }
 

@@ -24,6 +24,8 @@ static class Ui
 
     public static void Reset(DialogResult messageAnswer = DialogResult.OK)
     {
+        // The program's own culture: its SQL carries dates as zh-CN text (2026/12/1 0:00:00).
+        System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("zh-CN");
         Run("PaymentTest", "Schema.sql");
         Run("U9ZS", "U9ZS.sql");
         foreach (string table in new[] { "B_Info_RY", "V_UF_Dep", "B_Info_DepIndex" }) Sql("PaymentTest", "DELETE FROM " + table);

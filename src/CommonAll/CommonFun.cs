@@ -178,32 +178,44 @@ namespace CommonAll.CommonFun
                 var doc = new PrintDocument { DocumentName = g.FindForm() == null ? "" : g.FindForm().Text };
                 int next = 0;
                 doc.BeginPrint += (s, e) => next = 0;
-                doc.PrintPage += (s, e) => next = PrintPage(g, e, next);
+                doc.PrintPage += (s, e) =>
+                {
+                    // The page is drawn on a picture first: text drawn straight onto Mono's printer
+                    // page lands out of place.
+                    Rectangle area = e.MarginBounds;
+                    using (var picture = new Bitmap(area.Width * 2, area.Height * 2))
+                    using (Graphics graphics = Graphics.FromImage(picture))
+                    {
+                        graphics.ScaleTransform(2, 2);
+                        graphics.Clear(Color.White);
+                        next = PrintPage(g, graphics, new Rectangle(0, 0, area.Width, area.Height), next);
+                        e.Graphics.DrawImage(picture, area);
+                    }
+                    e.HasMorePages = next < VisibleRows(g).Count;
+                };
                 return doc;
             });
         }
 
         // Draws the title, the header row and as many rows as fit from row 'first'; returns the next row.
-        static int PrintPage(DataGridView grid, PrintPageEventArgs e, int first)
+        static int PrintPage(DataGridView grid, Graphics graphics, Rectangle area, int first)
         {
             List<DataGridViewColumn> columns = VisibleColumns(grid);
             List<DataGridViewRow> rows = VisibleRows(grid);
-            Rectangle area = e.MarginBounds;
             float scale = Math.Min(1f, area.Width / (float)Math.Max(1, columns.Sum(c => c.Width)));
             using (var font = new Font(grid.Font.FontFamily, 9f))
             using (var bold = new Font(grid.Font.FontFamily, 9f, FontStyle.Bold))
             {
-                float lineHeight = font.GetHeight(e.Graphics) + 6, y = area.Top;
-                e.Graphics.DrawString(grid.FindForm() == null ? "" : grid.FindForm().Text, bold, Brushes.Black, area.Left, y);
+                float lineHeight = font.GetHeight(graphics) + 6, y = area.Top;
+                graphics.DrawString(grid.FindForm() == null ? "" : grid.FindForm().Text, bold, Brushes.Black, area.Left, y);
                 y += lineHeight;
-                DrawLine(e.Graphics, columns.Select(c => c.HeaderText), columns, bold, area.Left, ref y, lineHeight, scale);
+                DrawLine(graphics, columns.Select(c => c.HeaderText), columns, bold, area.Left, ref y, lineHeight, scale);
                 int i = first;
                 while (i < rows.Count && y + lineHeight <= area.Bottom)
                 {
                     DataGridViewRow row = rows[i++];
-                    DrawLine(e.Graphics, columns.Select(c => Convert.ToString(row.Cells[c.Index].FormattedValue)), columns, font, area.Left, ref y, lineHeight, scale);
+                    DrawLine(graphics, columns.Select(c => Convert.ToString(row.Cells[c.Index].FormattedValue)), columns, font, area.Left, ref y, lineHeight, scale);
                 }
-                e.HasMorePages = i < rows.Count;
                 return i;
             }
         }

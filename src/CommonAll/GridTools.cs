@@ -26,10 +26,12 @@ namespace CommonAll.GridTools
                 .ToList();
         }
 
-        /// <summary>The current row's data row, or null when there is none.</summary>
+        /// <summary>The selected row's data row, else the current row's, or null when there is none.</summary>
         public static DataRow GridSelectRow(DataGridView grid)
         {
-            DataRowView view = grid.CurrentRow == null ? null : grid.CurrentRow.DataBoundItem as DataRowView;
+            // A row picked by its header is selected without always becoming the current row.
+            DataGridViewRow row = grid.SelectedRows.Count > 0 ? grid.SelectedRows[0] : grid.CurrentRow;
+            DataRowView view = row == null ? null : row.DataBoundItem as DataRowView;
             return view == null ? null : view.Row;
         }
 

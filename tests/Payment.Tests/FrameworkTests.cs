@@ -39,7 +39,7 @@ public class FrameworkTests
     }
 
     [Fact]
-    public void TickedRowsAndTheCurrentRowAreRead()
+    public void TickedRowsAndTheSelectedOrCurrentRowAreRead()
     {
         var grid = Grid(3);
         BizCommon.AddColumnChk_IsSelect(grid);
@@ -47,7 +47,10 @@ public class FrameworkTests
         grid.Rows[2].Cells["IsSelect"].Value = true;
         Assert.Equal(new object[] { "人员1", "人员3" }, BizCommon.GetSelectRowList(grid).Select(r => r["c_Name"]));
         grid.CurrentCell = grid.Rows[1].Cells["c_Name"];
+        grid.ClearSelection();
         Assert.Equal("人员2", BizCommon.GridSelectRow(grid)["c_Name"]);
+        grid.Rows[2].Selected = true;
+        Assert.Equal("人员3", BizCommon.GridSelectRow(grid)["c_Name"]);
         ((DataView)grid.DataSource).RowFilter = "c_Name = 'nobody'";
         Assert.Null(BizCommon.GridSelectRow(grid));
     }

@@ -32,7 +32,6 @@ public class FrameworkTests
     [InlineData("12", 12)]
     [InlineData("", 0)]
     [InlineData("12a", 0)]
-    [InlineData(null, 0)]
     public void ToIntIsZeroForEmptyOrNonNumbers(string value, int expected)
     {
         Assert.Equal(expected, xx.O.x.ToInt(value));

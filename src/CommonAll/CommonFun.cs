@@ -188,17 +188,18 @@ namespace CommonAll.CommonFun
                     {
                         graphics.ScaleTransform(2, 2);
                         graphics.Clear(Color.White);
-                        next = PrintPage(g, graphics, new Rectangle(0, 0, area.Width, area.Height), next);
+                        bool more;
+                        next = PrintPage(g, doc.DocumentName, graphics, new Rectangle(0, 0, area.Width, area.Height), next, out more);
                         e.Graphics.DrawImage(picture, area);
+                        e.HasMorePages = more;
                     }
-                    e.HasMorePages = next < VisibleRows(g).Count;
                 };
                 return doc;
             });
         }
 
         // Draws the title, the header row and as many rows as fit from row 'first'; returns the next row.
-        static int PrintPage(DataGridView grid, Graphics graphics, Rectangle area, int first)
+        static int PrintPage(DataGridView grid, string title, Graphics graphics, Rectangle area, int first, out bool more)
         {
             List<DataGridViewColumn> columns = VisibleColumns(grid);
             List<DataGridViewRow> rows = VisibleRows(grid);
@@ -207,7 +208,7 @@ namespace CommonAll.CommonFun
             using (var bold = new Font(grid.Font.FontFamily, 9f, FontStyle.Bold))
             {
                 float lineHeight = font.GetHeight(graphics) + 6, y = area.Top;
-                graphics.DrawString(grid.FindForm() == null ? "" : grid.FindForm().Text, bold, Brushes.Black, area.Left, y);
+                graphics.DrawString(title, bold, Brushes.Black, area.Left, y);
                 y += lineHeight;
                 DrawLine(graphics, columns.Select(c => c.HeaderText), columns, bold, area.Left, ref y, lineHeight, scale);
                 int i = first;
@@ -216,6 +217,7 @@ namespace CommonAll.CommonFun
                     DataGridViewRow row = rows[i++];
                     DrawLine(graphics, columns.Select(c => Convert.ToString(row.Cells[c.Index].FormattedValue)), columns, font, area.Left, ref y, lineHeight, scale);
                 }
+                more = i < rows.Count;
                 return i;
             }
         }

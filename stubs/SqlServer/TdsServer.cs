@@ -324,16 +324,16 @@ class Session
         {
             this.name = name;
             string t = (declared ?? "").ToUpperInvariant();
+            char whole = values.Any(v => v is long n && (n > int.MaxValue || n < int.MinValue)) ? 'l' : 'i';
             if (t.Contains("BIGINT")) kind = 'l';
-            else if (t == "INTEGER" || t.Contains("INT")) kind = values.Any(v => v is long n && (n > int.MaxValue || n < int.MinValue)) ? 'l' : 'i';
+            else if (t.Contains("INT")) kind = whole;
             else if (t.Contains("BIT")) kind = 'b';
             else if (t.Contains("FLOAT") || t.Contains("REAL") || t.Contains("DOUB") || t.Contains("DEC") || t.Contains("NUM") || t.Contains("MONEY")) kind = 'f';
             else if (t.Contains("DATE") || t.Contains("TIME")) kind = 'd';
             else if (t == "" || t == "BLOB")
             {
                 object first = values.FirstOrDefault(v => v != null && v != DBNull.Value);
-                kind = first is long ? 'i' : first is double ? 'f' : 's';
-                if (kind == 'i' && values.Any(v => v is long n && (n > int.MaxValue || n < int.MinValue))) kind = 'l';
+                kind = first is long ? whole : first is double ? 'f' : 's';
             }
             else kind = 's';
         }

@@ -217,7 +217,7 @@ Public Class frmBank1
         ' Enter moves focus to the next field, the same as Tab.
         Select Case e.KeyCode
             Case Keys.Enter
-                SendKeys.SendWait("{TAB}")
+                SendKeys.Send("{TAB}")
 
         End Select
 

@@ -88,7 +88,7 @@ Public Class frmBank2
             Case Keys.Enter
                 ' Tab follows TabIndex, so Enter walks from TEXT2 (1) through TEXT9 (8). TEXT1 is
                 ' disabled and skipped.
-                SendKeys.SendWait("{TAB}")
+                SendKeys.Send("{TAB}")
         End Select
 
     End Sub

@@ -83,7 +83,7 @@ Public Class frmBank3
         Select Case e.KeyCode
             Case Keys.Enter
                 ' Enter moves focus to the next field, the same as Tab.
-                SendKeys.SendWait("{TAB}")
+                SendKeys.Send("{TAB}")
         End Select
     End Sub
 #End Region

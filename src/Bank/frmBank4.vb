@@ -71,7 +71,7 @@ Partial Public Class frmBank4
         Select Case e.KeyCode
                 Case Keys.Enter
                 ' Enter moves focus to the next field, the same as Tab.
-                SendKeys.SendWait("{TAB}")
+                SendKeys.Send("{TAB}")
         End Select
     End Sub
     Private Sub MAXRECORD()

@@ -412,60 +412,26 @@ class Reader
     public string BVarChar() { int n = Byte(); string s = Encoding.Unicode.GetString(b, Pos, n * 2); Pos += n * 2; return s; }
     byte[] Take(int n) { var r = new byte[n]; Array.Copy(b, Pos, r, 0, n); Pos += n; return r; }
 
+    // The parameter types that the programs' SqlClient calls send: int, float, datetime, nvarchar.
     public object TypedValue()
     {
         byte type = Byte();
         switch (type)
         {
-            case 0x1F: return null;
-            case 0x30: return (long)Byte();
-            case 0x32: return (long)Byte();
-            case 0x34: return (long)BitConverter.ToInt16(Take(2));
-            case 0x38: return (long)Int();
-            case 0x7F: return BitConverter.ToInt64(Take(8));
-            case 0x3B: return (double)BitConverter.ToSingle(Take(4));
-            case 0x3E: return BitConverter.ToDouble(Take(8));
-            case 0x3D: return DateTimeValue(8);
-            case 0x26: case 0x68: case 0x6D: case 0x6F: case 0x6E:
+            case 0x26: case 0x6D: case 0x6F:
                 {
                     Byte();
                     int len = Byte();
                     if (len == 0) return null;
+                    if (type == 0x6F) return DateTimeValue(len);
                     byte[] v = Take(len);
                     if (type == 0x6D) return len == 4 ? BitConverter.ToSingle(v) : BitConverter.ToDouble(v);
-                    if (type == 0x6F) { Pos -= len; return DateTimeValue(len); }
-                    if (type == 0x6E) return (double)(len == 4 ? BitConverter.ToInt32(v) : ((long)BitConverter.ToInt32(v, 0) << 32 | BitConverter.ToUInt32(v, 4))) / 10000;
                     return len switch { 1 => (long)v[0], 2 => (long)BitConverter.ToInt16(v), 4 => (long)BitConverter.ToInt32(v), _ => BitConverter.ToInt64(v) };
                 }
-            case 0x6A: case 0x6C:
-                {
-                    Byte(); Byte(); int scale = Byte();
-                    int len = Byte();
-                    if (len == 0) return null;
-                    bool positive = Byte() == 1;
-                    var mag = new System.Numerics.BigInteger(Take(len - 1).Concat(new byte[] { 0 }).ToArray());
-                    double value = (double)mag / Math.Pow(10, scale);
-                    return positive ? value : -value;
-                }
-            case 0x28: case 0x29: case 0x2A: case 0x2B:
-                {
-                    int scale = type == 0x28 ? 0 : Byte();
-                    int len = Byte();
-                    if (len == 0) return null;
-                    byte[] v = Take(len);
-                    int timeLen = type == 0x28 ? 0 : (type == 0x2B ? len - 5 : len - 3);
-                    long ticks = 0;
-                    for (int i = timeLen - 1; i >= 0; i--) ticks = ticks * 256 + v[i];
-                    ticks *= (long)Math.Pow(10, 7 - scale);
-                    if (type == 0x29) return new DateTime(ticks).ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture);
-                    int days = v[timeLen] | v[timeLen + 1] << 8 | v[timeLen + 2] << 16;
-                    return TdsServer.FormatDate(new DateTime(1, 1, 1).AddDays(days).AddTicks(ticks));
-                }
-            case 0xE7: case 0xEF: case 0xA7: case 0xAF: case 0xA5: case 0xAD:
+            case 0xE7:
                 {
                     int max = UShort();
-                    bool unicode = type == 0xE7 || type == 0xEF;
-                    if (type != 0xA5 && type != 0xAD) Skip(5);
+                    Skip(5);
                     byte[] data;
                     if (max == 0xFFFF)
                     {
@@ -481,8 +447,7 @@ class Reader
                         if (len == 0xFFFF) return null;
                         data = Take(len);
                     }
-                    if (type == 0xA5 || type == 0xAD) return data;
-                    return unicode ? Encoding.Unicode.GetString(data) : Encoding.Latin1.GetString(data);
+                    return Encoding.Unicode.GetString(data);
                 }
             default:
                 throw new InvalidDataException("unsupported parameter type 0x" + type.ToString("X2"));

@@ -135,7 +135,7 @@ Public Class frmBank1
         ' Match is on the exact name in A3.
         Dim Temp As String = "SELECT A3  FROM TBANKS1 WHERE (TBANKS1.A3)=@A3"
         Dim ds2 As DataSet
-        Dim Found As Object
+        Found = False
         ds2 = New DataSet
         SqlDataAdapter2 = New SqlDataAdapter(Temp, SqlConnectionr)
         SqlDataAdapter2.SelectCommand.Parameters.AddWithValue("@A3", TEXT3.Text)
@@ -249,9 +249,7 @@ Public Class frmBank1
         ds2.Clear()
         Dataadapter1.Fill(ds2)
         If ds2.Tables(0).Rows.Count > 0 Then
-            ' The row index is taken as the code minus one, so code 5 selects row 4. This lands on
-            ' the right row only while codes run from 1 with no gaps.
-            BS.Position = Val(ds2.Tables(0).Rows(0).Item(0)) - 1
+            BS.Position = BS.Find("A1", ds2.Tables(0).Rows(0).Item(0))
         End If
         Dataadapter1.Dispose()
         sqlconnection2.Close()
@@ -292,11 +290,13 @@ Public Class frmBank1
 
     Dim Position_Count As Integer
     Dim Position_old As Integer
+    Dim Found As Boolean
     Private Sub SAVEBUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SAVEBUTTON.Click
         On Error Resume Next
         ' The row count is taken before the insert and reload.
         Position_Count = BS.Count
         SEARCHUSERS()
+        If Found Then Exit Sub
         SAVERECORD()
         frmBank1_Load(sender, e)
         BS.Position = Position_Count + 1

@@ -134,13 +134,11 @@ Public Class frmBank2
             .Parameters.Add("@B1", SqlDbType.Int).Value = TEXT1.Text.Trim
             .Parameters.Add("@B2", SqlDbType.NVarChar).Value = TEXT2.Text.Trim
             .Parameters.Add("@B3", SqlDbType.DateTime).Value = TEXT3.Text.Trim
-            ' TEXT8 pairs with B4 and TEXT4 with B8, here, in UPDATERECORD and in DISPLAYRECORD.
-            ' The three places must stay in step.
-            .Parameters.Add("@B4", SqlDbType.NVarChar).Value = TEXT8.Text.Trim
+            .Parameters.Add("@B4", SqlDbType.NVarChar).Value = TEXT4.Text.Trim
             .Parameters.Add("@B5", SqlDbType.NVarChar).Value = TEXT5.Text.Trim
             .Parameters.Add("@B6", SqlDbType.NVarChar).Value = TEXT6.Text.Trim
             .Parameters.Add("@B7", SqlDbType.NVarChar).Value = TEXT7.Text.Trim
-            .Parameters.Add("@B8", SqlDbType.Float).Value = TEXT4.Text.Trim
+            .Parameters.Add("@B8", SqlDbType.Float).Value = TEXT8.Text.Trim
             .Parameters.Add("@B9", SqlDbType.NVarChar).Value = TEXT9.Text.Trim
             .CommandText = CommandString
         End With
@@ -165,12 +163,12 @@ Public Class frmBank2
             ' skipped, leaving the fields as they were.
             .TEXT2.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B2").ToString
             .TEXT1.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B1").ToString
-            .TEXT3.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B3").ToString
-            .TEXT8.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B4").ToString
+            .TEXT3.Value = ds.Tables("TBANKS2").Rows(BS.Position).Item("B3")
+            .TEXT4.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B4").ToString
             .TEXT5.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B5").ToString
             .TEXT6.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B6").ToString
             .TEXT7.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B7").ToString
-            .TEXT4.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B8").ToString
+            .TEXT8.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B8").ToString
             .TEXT9.Text = ds.Tables("TBANKS2").Rows(BS.Position).Item("B9").ToString
 
         End With
@@ -194,11 +192,11 @@ Public Class frmBank2
             .Parameters.Add("@B1", SqlDbType.Int).Value = TEXT1.Text.Trim
             .Parameters.Add("@B2", SqlDbType.NVarChar).Value = TEXT2.Text.Trim
             .Parameters.Add("@B3", SqlDbType.DateTime).Value = TEXT3.Text.Trim
-            .Parameters.Add("@B4", SqlDbType.NVarChar).Value = TEXT8.Text.Trim
+            .Parameters.Add("@B4", SqlDbType.NVarChar).Value = TEXT4.Text.Trim
             .Parameters.Add("@B5", SqlDbType.NVarChar).Value = TEXT5.Text.Trim
             .Parameters.Add("@B6", SqlDbType.NVarChar).Value = TEXT6.Text.Trim
             .Parameters.Add("@B7", SqlDbType.NVarChar).Value = TEXT7.Text.Trim
-            .Parameters.Add("@B8", SqlDbType.Float).Value = TEXT4.Text.Trim
+            .Parameters.Add("@B8", SqlDbType.Float).Value = TEXT8.Text.Trim
             .Parameters.Add("@B9", SqlDbType.NVarChar).Value = TEXT9.Text.Trim
         End With
 
@@ -241,10 +239,7 @@ Public Class frmBank2
         ' When several rows share the selected B6, only the first row returned is used, and the
         ' query has no ORDER BY.
         If MYTREEVIEWCATEGORY.Tables(0).Rows.Count > 0 Then
-            ' Position is taken as B1 minus 1. This lands on the matching row only while the rows,
-            ' in ORDER BY B1 order, carry B1 values 1, 2, 3 and so on with no gaps. For example,
-            ' B1 = 7 selects the seventh row.
-            BS.Position = Val(MYTREEVIEWCATEGORY.Tables(0).Rows(0).Item(0)) - 1
+            BS.Position = BS.Find("B1", MYTREEVIEWCATEGORY.Tables(0).Rows(0).Item(0))
         End If
 
         'BS = NAME OF BINDINGSOURCE1 TO NAVIGATE FROM RECORD TO RECORD

@@ -156,7 +156,7 @@ Public Class frmBank3
             .TEXT2.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C2").ToString
             .TEXT1.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C1").ToString
             .TEXT3.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C3").ToString
-            .TEXT4.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C4").ToString
+            .TEXT4.Value = ds.Tables("TBANKS3").Rows(BS.Position).Item("C4")
             .TEXT5.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C5").ToString
             .TEXT6.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C6").ToString
             .TEXT7.Text = ds.Tables("TBANKS3").Rows(BS.Position).Item("C7").ToString
@@ -224,10 +224,8 @@ Public Class frmBank3
         ds.Clear()
         myadapter.Fill(ds)
         If ds.Tables(0).Rows.Count > 0 Then
-            ' Moves to the row whose position is C1 minus 1 (code 4 goes to position 3). This
-            ' matches only while the codes run 1, 2, 3 with no gaps in the load's ORDER BY C1. If
-            ' several rows share the same C6, the first row returned is used.
-            BS.Position = CInt(Val(ds.Tables(0).Rows(0).Item(0)) - 1)
+            ' If several rows share the same C6, the first row returned is used.
+            BS.Position = BS.Find("C1", ds.Tables(0).Rows(0).Item(0))
         End If
         myadapter.Dispose()
         conn.Close()

@@ -136,7 +136,7 @@ Partial Public Class frmBank4
         On Error Resume Next
         With Me
             .TEXT1.Text = ds.Tables("TBANKS4").Rows(BS.Position)("D1").ToString
-            .TEXT2.Text = ds.Tables("TBANKS4").Rows(BS.Position)("D2").ToString
+            .TEXT2.Value = ds.Tables("TBANKS4").Rows(BS.Position)("D2")
             .TEXT3.Text = ds.Tables("TBANKS4").Rows(BS.Position)("D3").ToString
             .TEXT4.Text = ds.Tables("TBANKS4").Rows(BS.Position)("D4").ToString
             .TEXT5.Text = ds.Tables("TBANKS4").Rows(BS.Position)("D5").ToString

@@ -57,7 +57,7 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub ACustomerNameSavedTwiceIsWarnedAbout()
+    Public Sub ACustomerNameSavedTwiceIsWarnedAboutAndNotSaved()
         Execute("INSERT INTO TBANKS1 (A1, A3) VALUES (41, 'أحمد علي')")
         Dim Screen = OpenScreen(Of frmBank1)(Login.BANK1BUTTON)
         Screen.ADDBUTTON.PerformClick()
@@ -65,6 +65,25 @@ Public Class ScreenTests
         Screen.TEXT3.Text = "أحمد علي"
         Screen.SAVEBUTTON.PerformClick()
         Assert.Equal({"تكرار بيانات عميل"}, Captions)
+        Assert.Equal(1, Query("SELECT A1 FROM TBANKS1").Rows.Count)
+    End Sub
+
+    <Theory>
+    <InlineData(1, "A", "A3")>
+    <InlineData(2, "B", "B6")>
+    <InlineData(3, "C", "C6")>
+    Public Sub ATreePickAfterADeleteShowsThePickedRecord(ByVal Number As Integer, ByVal Prefix As String, ByVal Name As String)
+        For Code = 1 To 4
+            Execute(String.Format("INSERT INTO TBANKS{0} ({1}1, {2}) VALUES ({3}, 'N{3}')", Number, Prefix, Name, Code))
+        Next
+        Dim Screen = OpenScreen(Of Form)(Login.Controls.Find("BANK" & Number & "BUTTON", True)(0))
+        Dim Find = Function(ControlName As String) Screen.Controls.Find(ControlName, True)(0)
+        CType(Find("NEXTBUTTON"), Button).PerformClick()
+        CType(Find("DELETEBUTTON"), Button).PerformClick()
+        Dim Tree = CType(Find("TreeView1"), TreeView)
+        Assert.Equal({"N1", "N3", "N4"}, Nodes(Tree))
+        Tree.SelectedNode = Tree.Nodes(1)
+        Assert.Equal("3", Find("TEXT1").Text)
     End Sub
 
     <Fact>
@@ -78,27 +97,30 @@ Public Class ScreenTests
         Screen.TEXT6.Text = "أحمد علي"
         Screen.TEXT8.Text = "1250.5"
         Assert.Equal("ألف ومائتان وخمسون جنيه مصري وخمسون قرش", Screen.TEXT9.Text)
-        Screen.TEXT4.Text = "7.25"
+        Screen.TEXT4.Text = "فرع القاهرة"
         Screen.SAVEBUTTON.PerformClick()
         Screen.ADDBUTTON.PerformClick()
+        Screen.TEXT3.Value = New Date(2026, 4, 20)
         Screen.TEXT6.Text = "منى سعيد"
         Screen.TEXT8.Text = "20"
-        Screen.TEXT4.Text = "1"
         Screen.SAVEBUTTON.PerformClick()
         Dim Row = Query("SELECT B3, B4, B8, B9 FROM TBANKS2 WHERE B1 = 1").Rows(0)
         Assert.Equal(New Date(2026, 12, 16), Row("B3"))
-        Assert.Equal("1250.5", Row("B4"))
-        Assert.Equal(7.25, Row("B8"))
+        Assert.Equal("فرع القاهرة", Row("B4"))
+        Assert.Equal(1250.5, Row("B8"))
         Assert.Equal("ألف ومائتان وخمسون جنيه مصري وخمسون قرش", Row("B9"))
         Assert.Equal({"أحمد علي", "منى سعيد"}, Nodes(Screen.TreeView1))
         Assert.Equal("2 من 2", Screen.RECORDSLABEL.Text)
 
         Screen.TreeView1.SelectedNode = Screen.TreeView1.Nodes(0)
         Assert.Equal("1250.5", Screen.TEXT8.Text)
-        Assert.Equal(New Date(2026, 12, 16), Screen.TEXT3.Value.Date)
+        Assert.Equal("فرع القاهرة", Screen.TEXT4.Text)
+        Assert.Contains("فرع القاهرة", Screen.TEXT4.Items.Cast(Of String))
         Screen.TEXT7.Text = "ملاحظة"
         Screen.EDITBUTTON.PerformClick()
-        Assert.Equal("ملاحظة", Query("SELECT B7 FROM TBANKS2 WHERE B1 = 1").Rows(0)(0))
+        Row = Query("SELECT B3, B7 FROM TBANKS2 WHERE B1 = 1").Rows(0)
+        Assert.Equal("ملاحظة", Row("B7"))
+        Assert.Equal(New Date(2026, 12, 16), Row("B3"))
         Screen.DELETEBUTTON.PerformClick()
         Assert.Equal({"منى سعيد"}, Nodes(Screen.TreeView1))
     End Sub
@@ -116,20 +138,22 @@ Public Class ScreenTests
         Assert.Equal("ألفان جنيه مصري", Screen.TEXT9.Text)
         Screen.SAVEBUTTON.PerformClick()
         Screen.ADDBUTTON.PerformClick()
+        Screen.TEXT4.Value = New Date(2026, 2, 10)
         Screen.TEXT6.Text = "منى سعيد"
         Screen.TEXT8.Text = "15.75"
         Screen.SAVEBUTTON.PerformClick()
         Dim Row = Query("SELECT C4, C8, C9 FROM TBANKS3 WHERE C1 = 2").Rows(0)
         Assert.Equal(15.75, Row("C8"))
         Assert.Equal("خمسة عشر جنيه مصري وخمسة وسبعون قرش", Row("C9"))
-        Assert.Equal(New Date(2026, 1, 31), Query("SELECT C4 FROM TBANKS3 WHERE C1 = 1").Rows(0)(0))
         Assert.Contains("جاري", Screen.TEXT3.Items.Cast(Of String))
 
         Screen.TreeView1.SelectedNode = Screen.TreeView1.Nodes(0)
         Assert.Equal("2000", Screen.TEXT8.Text)
         Screen.TEXT5.Text = "فرع المعادي"
         Screen.EDITBUTTON.PerformClick()
-        Assert.Equal("فرع المعادي", Query("SELECT C5 FROM TBANKS3 WHERE C1 = 1").Rows(0)(0))
+        Row = Query("SELECT C4, C5 FROM TBANKS3 WHERE C1 = 1").Rows(0)
+        Assert.Equal("فرع المعادي", Row("C5"))
+        Assert.Equal(New Date(2026, 1, 31), Row("C4"))
         Screen.DELETEBUTTON.PerformClick()
         Assert.Equal("1 من 1", Screen.RECORDSLABEL.Text)
     End Sub
@@ -139,7 +163,7 @@ Public Class ScreenTests
         Dim Screen = OpenScreen(Of frmBank4)(Login.BANK4BUTTON)
         For Each Account In {"ACC-200", "ACC-100"}
             Screen.ADDBUTTON.PerformClick()
-            Screen.TEXT2.Value = New Date(2026, 12, 1)
+            Screen.TEXT2.Value = New Date(2026, 5, CInt(Account.Substring(4, 1)))
             Screen.TEXT3.Text = "تحويل"
             For Each Amount In {Screen.TEXT8, Screen.TEXT9, Screen.TEXT10, Screen.TEXT11}
                 Amount.Text = "100.5"
@@ -149,14 +173,14 @@ Public Class ScreenTests
         Next
         Assert.Equal({"ACC-200", "ACC-100"}, Nodes(Screen.TreeView1))
         Assert.Equal(100.5, Query("SELECT D8 FROM TBANKS4 WHERE D1 = 2").Rows(0)(0))
-        Screen.FIRSTBUTTON.PerformClick()
-        Screen.TreeView1.SelectedNode = Screen.TreeView1.Nodes(1)
-        Assert.Equal("2", Screen.TEXT1.Text)
-        Assert.Equal("2 من 2", Screen.RECORDSLABEL.Text)
+        Screen.TreeView1.SelectedNode = Screen.TreeView1.Nodes(0)
+        Assert.Equal("1", Screen.TEXT1.Text)
+        Assert.Equal("1 من 2", Screen.RECORDSLABEL.Text)
         Screen.TEXT15.Text = "تم"
         Screen.EDITBUTTON.PerformClick()
-        Assert.Equal("تم", Query("SELECT D15 FROM TBANKS4 WHERE D1 = 2").Rows(0)(0))
+        Assert.Equal("تم", Query("SELECT D15 FROM TBANKS4 WHERE D1 = 1").Rows(0)(0))
+        Assert.Equal(New Date(2026, 5, 2), Query("SELECT D2 FROM TBANKS4 WHERE D1 = 1").Rows(0)(0))
         Screen.DELETEBUTTON.PerformClick()
-        Assert.Equal({"ACC-200"}, Nodes(Screen.TreeView1))
+        Assert.Equal({"ACC-100"}, Nodes(Screen.TreeView1))
     End Sub
 End Class

@@ -88,7 +88,7 @@ namespace CommonAll.CommonFun
     /// <summary>The work behind the grid buttons, on the grid's visible columns and rows.</summary>
     internal static class GridActions
     {
-        static readonly ConditionalWeakTable<DataGridView, PrintDocument> Documents = new ConditionalWeakTable<DataGridView, PrintDocument>();
+        static readonly ConditionalWeakTable<DataGridView, PageSettings> Pages = new ConditionalWeakTable<DataGridView, PageSettings>();
 
         static List<DataGridViewColumn> VisibleColumns(DataGridView grid)
         {
@@ -170,32 +170,30 @@ namespace CommonAll.CommonFun
             }
         }
 
-        /// <summary>The grid's print: its page settings stay with the grid between prints.</summary>
+        /// <summary>A new print of the grid for each print and preview; its page settings stay with the grid between prints.</summary>
         internal static PrintDocument Document(DataGridView grid)
         {
-            return Documents.GetValue(grid, g =>
+            var doc = new PrintDocument { DocumentName = grid.FindForm() == null ? "" : grid.FindForm().Text };
+            doc.DefaultPageSettings = Pages.GetValue(grid, g => doc.DefaultPageSettings);
+            int next = 0;
+            doc.BeginPrint += (s, e) => next = 0;
+            doc.PrintPage += (s, e) =>
             {
-                var doc = new PrintDocument { DocumentName = g.FindForm() == null ? "" : g.FindForm().Text };
-                int next = 0;
-                doc.BeginPrint += (s, e) => next = 0;
-                doc.PrintPage += (s, e) =>
+                // The page is drawn on a picture first: text drawn straight onto Mono's printer
+                // page lands out of place.
+                Rectangle area = e.MarginBounds;
+                using (var picture = new Bitmap(area.Width * 2, area.Height * 2))
+                using (Graphics graphics = Graphics.FromImage(picture))
                 {
-                    // The page is drawn on a picture first: text drawn straight onto Mono's printer
-                    // page lands out of place.
-                    Rectangle area = e.MarginBounds;
-                    using (var picture = new Bitmap(area.Width * 2, area.Height * 2))
-                    using (Graphics graphics = Graphics.FromImage(picture))
-                    {
-                        graphics.ScaleTransform(2, 2);
-                        graphics.Clear(Color.White);
-                        bool more;
-                        next = PrintPage(g, doc.DocumentName, graphics, new Rectangle(0, 0, area.Width, area.Height), next, out more);
-                        e.Graphics.DrawImage(picture, area);
-                        e.HasMorePages = more;
-                    }
-                };
-                return doc;
-            });
+                    graphics.ScaleTransform(2, 2);
+                    graphics.Clear(Color.White);
+                    bool more;
+                    next = PrintPage(grid, doc.DocumentName, graphics, new Rectangle(0, 0, area.Width, area.Height), next, out more);
+                    e.Graphics.DrawImage(picture, area);
+                    e.HasMorePages = more;
+                }
+            };
+            return doc;
         }
 
         // Draws the title, the header row and as many rows as fit from row 'first'; returns the next row.
@@ -204,8 +202,14 @@ namespace CommonAll.CommonFun
             List<DataGridViewColumn> columns = VisibleColumns(grid);
             List<DataGridViewRow> rows = VisibleRows(grid);
             float scale = Math.Min(1f, area.Width / (float)Math.Max(1, columns.Sum(c => c.Width)));
-            using (var font = new Font(grid.Font.FontFamily, 9f))
-            using (var bold = new Font(grid.Font.FontFamily, 9f, FontStyle.Bold))
+            // The text shrinks until the widest value fits its column, so each value prints whole.
+            float size = 9f;
+            using (var probe = new Font(grid.Font.FontFamily, 9f, FontStyle.Bold))
+                foreach (DataGridViewColumn c in columns)
+                    foreach (string text in rows.Select(r => Convert.ToString(r.Cells[c.Index].FormattedValue)).Concat(new[] { c.HeaderText }))
+                        size = Math.Min(size, 9f * (c.Width * scale - 4) / Math.Max(1f, graphics.MeasureString(text, probe).Width));
+            using (var font = new Font(grid.Font.FontFamily, size))
+            using (var bold = new Font(grid.Font.FontFamily, size, FontStyle.Bold))
             {
                 float lineHeight = font.GetHeight(graphics) + 6, y = area.Top;
                 graphics.DrawString(title, bold, Brushes.Black, area.Left, y);

@@ -96,15 +96,16 @@ public class FrameworkTests
     public void ThePrintRunsOverPagesAndKeepsItsPageSettings()
     {
         var grid = Grid(120);
-        PrintDocument doc = CommonAll.CommonFun.GridActions.Document(grid);
-        doc.PrintController = new PreviewPrintController();
-        doc.Print();
-        int portraitPages = ((PreviewPrintController)doc.PrintController).GetPreviewPageInfo().Length;
+        int portraitPages = PreviewPages(CommonAll.CommonFun.GridActions.Document(grid));
         Assert.True(portraitPages > 1);
-        doc.DefaultPageSettings.Landscape = true;
+        CommonAll.CommonFun.GridActions.Document(grid).DefaultPageSettings.Landscape = true;
+        Assert.True(PreviewPages(CommonAll.CommonFun.GridActions.Document(grid)) > portraitPages);
+    }
+
+    static int PreviewPages(PrintDocument doc)
+    {
         doc.PrintController = new PreviewPrintController();
         doc.Print();
-        Assert.True(((PreviewPrintController)doc.PrintController).GetPreviewPageInfo().Length > portraitPages);
-        Assert.Same(doc, CommonAll.CommonFun.GridActions.Document(grid));
+        return ((PreviewPrintController)doc.PrintController).GetPreviewPageInfo().Length;
     }
 }

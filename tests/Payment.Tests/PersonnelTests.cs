@@ -1,4 +1,9 @@
+using System;
 using System.Data;
+using System.IO;
+using System.Text;
+using System.Text.RegularExpressions;
+using System.Threading;
 using System.Linq;
 using System.Windows.Forms;
 using Bank;
@@ -87,6 +92,33 @@ public class PersonnelTests
         Ui.Click(list, "新建");
         Assert.Equal(new[] { "人员不能为空!" }, Ui.Messages);
         Assert.Empty(Names(list));
+    }
+
+    [Fact]
+    public void APrintAfterAPreviewReachesThePrinterWithTheGridsRows()
+    {
+        for (int i = 1; i <= 80; i++) Ui.Sql("PaymentTest", "INSERT INTO B_Info_RY (c_Name, c_Code) VALUES ('人员" + i + "', '6222" + i + "')");
+        var list = Ui.Show(new Frm_RY_List());
+        Ui.When<PrintPreviewDialog>(preview =>
+        {
+            preview.PrintPreviewControl.Refresh();
+            preview.Close();
+        });
+        Ui.Click(list, "打印预览");
+        // The printer is cups-pdf (README), which writes each job to ~/PDF.
+        string folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF");
+        Directory.CreateDirectory(folder);
+        string[] before = Directory.GetFiles(folder, "*.pdf");
+        Ui.When<Form>(dialog => ((Button)dialog.AcceptButton).PerformClick(), "Print");
+        Ui.Click(list, "打印");
+        int pages = 0;
+        for (int wait = 0; wait < 300 && pages < 2; wait++)
+        {
+            Thread.Sleep(100);
+            pages = Directory.GetFiles(folder, "*.pdf").Except(before)
+                .Select(pdf => Regex.Matches(File.ReadAllText(pdf, Encoding.ASCII), @"/Type\s*/Page[^s]").Count).DefaultIfEmpty(0).Max();
+        }
+        Assert.True(pages > 1);
     }
 
     [Fact]

@@ -18,12 +18,14 @@ namespace Bank
         public string Create_Excel(string folder, string docNo, string direction, string account, string summary)
         {
             string erp = ConfigurationManager.AppSettings["ErpTables"];
+            // Only the lines with an amount on the chosen side are paid.
+            string side = direction == "借" ? "AccountedDr" : "AccountedCr";
             DataTable lines = Fill(@"
 SELECT B.SerialNo, B.AccountedDr, B.AccountedCr, C.Abstracts
 FROM " + erp + @".GL_Voucher AS A
 INNER JOIN " + erp + @".GL_Entry AS B ON A.ID = B.Voucher
 INNER JOIN " + erp + @".GL_Entry_Trl AS C ON B.ID = C.ID
-WHERE A.DocNo = @DocNo AND B.Account = @Account
+WHERE A.DocNo = @DocNo AND B.Account = @Account AND B." + side + @" <> 0
 ORDER BY B.SerialNo", new SqlParameter("@DocNo", docNo), new SqlParameter("@Account", account));
             if (lines.Rows.Count == 0)
             {
@@ -49,7 +51,7 @@ ORDER BY B.SerialNo", new SqlParameter("@DocNo", docNo), new SqlParameter("@Acco
                     }
                     sheet.Cell(r, 1).Value = person["c_Name"].ToString();
                     sheet.Cell(r, 2).Value = person["c_Code"].ToString();
-                    sheet.Cell(r, 3).Value = Convert.ToDouble(line[direction == "借" ? "AccountedDr" : "AccountedCr"]);
+                    sheet.Cell(r, 3).Value = Convert.ToDouble(line[side]);
                     sheet.Cell(r, 4).Value = summary;
                     r++;
                 }

@@ -82,10 +82,14 @@ public class VoucherExportTests
     }
 
     [Fact]
-    public void TheDirectionPicksTheDebitOrCreditAmount()
+    public void TheDirectionPicksTheDebitOrCreditAmountAndSkipsLinesWithNone()
     {
         Assert.Equal("", new BizPrint_Excel().Create_Excel(folder, "记-0002", "借", Account, "运费"));
         Assert.Equal(new[] { "李四", "6222002", "30", "运费" }, Rows(Path.Combine(folder, "记-0002.xlsx"))[1]);
+        Line(13, 1, 3, Account, 40, 0, "李四退款");
+        Assert.Equal("", new BizPrint_Excel().Create_Excel(folder, "记-0001", "贷", Account, "差旅费"));
+        Assert.Equal(2, Rows(Path.Combine(folder, "记-0001.xlsx")).Length);
+        Assert.Contains("没有科目", new BizPrint_Excel().Create_Excel(folder, "记-0003", "借", Account, ""));
     }
 
     [Fact]

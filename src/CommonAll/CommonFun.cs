@@ -176,7 +176,8 @@ namespace CommonAll.CommonFun
             var doc = new PrintDocument { DocumentName = grid.FindForm() == null ? "" : grid.FindForm().Text };
             doc.DefaultPageSettings = Pages.GetValue(grid, g => doc.DefaultPageSettings);
             int next = 0;
-            doc.BeginPrint += (s, e) => next = 0;
+            float size = 0;
+            doc.BeginPrint += (s, e) => { next = 0; size = 0; };
             doc.PrintPage += (s, e) =>
             {
                 // The page is drawn on a picture first: text drawn straight onto Mono's printer
@@ -188,7 +189,7 @@ namespace CommonAll.CommonFun
                     graphics.ScaleTransform(2, 2);
                     graphics.Clear(Color.White);
                     bool more;
-                    next = PrintPage(grid, doc.DocumentName, graphics, new Rectangle(0, 0, area.Width, area.Height), next, out more);
+                    next = PrintPage(grid, doc.DocumentName, graphics, new Rectangle(0, 0, area.Width, area.Height), next, ref size, out more);
                     e.Graphics.DrawImage(picture, area);
                     e.HasMorePages = more;
                 }
@@ -197,17 +198,21 @@ namespace CommonAll.CommonFun
         }
 
         // Draws the title, the header row and as many rows as fit from row 'first'; returns the next row.
-        static int PrintPage(DataGridView grid, string title, Graphics graphics, Rectangle area, int first, out bool more)
+        // 'size' is the text size, worked out on the first page of a print (0 until then).
+        static int PrintPage(DataGridView grid, string title, Graphics graphics, Rectangle area, int first, ref float size, out bool more)
         {
             List<DataGridViewColumn> columns = VisibleColumns(grid);
             List<DataGridViewRow> rows = VisibleRows(grid);
             float scale = Math.Min(1f, area.Width / (float)Math.Max(1, columns.Sum(c => c.Width)));
             // The text shrinks until the widest value fits its column, so each value prints whole.
-            float size = 9f;
-            using (var probe = new Font(grid.Font.FontFamily, 9f, FontStyle.Bold))
-                foreach (DataGridViewColumn c in columns)
-                    foreach (string text in rows.Select(r => Convert.ToString(r.Cells[c.Index].FormattedValue)).Concat(new[] { c.HeaderText }))
-                        size = Math.Min(size, 9f * (c.Width * scale - 4) / Math.Max(1f, graphics.MeasureString(text, probe).Width));
+            if (size == 0)
+            {
+                size = 9f;
+                using (var probe = new Font(grid.Font.FontFamily, 9f, FontStyle.Bold))
+                    foreach (DataGridViewColumn c in columns)
+                        foreach (string text in rows.Select(r => Convert.ToString(r.Cells[c.Index].FormattedValue)).Concat(new[] { c.HeaderText }))
+                            size = Math.Min(size, 9f * (c.Width * scale - 4) / Math.Max(1f, graphics.MeasureString(text, probe).Width));
+            }
             using (var font = new Font(grid.Font.FontFamily, size))
             using (var bold = new Font(grid.Font.FontFamily, size, FontStyle.Bold))
             {

@@ -68,7 +68,7 @@ namespace CommonAll.CommonFun
                         }
                         break;
                     case ToolBarButtons.PageChange_List:
-                        PageSettings page = GridActions.Document(grid).DefaultPageSettings;
+                        PageSettings page = GridActions.Page(grid);
                         page.Landscape = !page.Landscape;
                         break;
                     case ToolBarButtons.PageSize_List: GridActions.ChoosePaper(grid); break;
@@ -166,15 +166,21 @@ namespace CommonAll.CommonFun
                 list.SelectedIndex = 0;
                 var ok = new Button { Text = "确定", Left = 152, Top = 48, DialogResult = DialogResult.OK };
                 form.Controls.AddRange(new Control[] { list, ok });
-                if (form.ShowDialog() == DialogResult.OK) Document(grid).DefaultPageSettings.PaperSize = (PaperSize)list.SelectedItem;
+                if (form.ShowDialog() == DialogResult.OK) Page(grid).PaperSize = (PaperSize)list.SelectedItem;
             }
         }
 
-        /// <summary>A new print of the grid for each print and preview; its page settings stay with the grid between prints.</summary>
+        /// <summary>The grid's page settings, kept with the grid between prints.</summary>
+        internal static PageSettings Page(DataGridView grid)
+        {
+            return Pages.GetValue(grid, g => new PageSettings());
+        }
+
+        /// <summary>A new print of the grid for each print and preview, on the grid's page settings.</summary>
         internal static PrintDocument Document(DataGridView grid)
         {
             var doc = new PrintDocument { DocumentName = grid.FindForm() == null ? "" : grid.FindForm().Text };
-            doc.DefaultPageSettings = Pages.GetValue(grid, g => doc.DefaultPageSettings);
+            doc.DefaultPageSettings = Page(grid);
             int next = 0;
             float size = 0;
             doc.BeginPrint += (s, e) => { next = 0; size = 0; };

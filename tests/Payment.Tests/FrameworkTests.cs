@@ -98,7 +98,7 @@ public class FrameworkTests
         var grid = Grid(120);
         int portraitPages = PreviewPages(CommonAll.CommonFun.GridActions.Document(grid));
         Assert.True(portraitPages > 1);
-        CommonAll.CommonFun.GridActions.Document(grid).DefaultPageSettings.Landscape = true;
+        CommonAll.CommonFun.GridActions.Page(grid).Landscape = true;
         Assert.True(PreviewPages(CommonAll.CommonFun.GridActions.Document(grid)) > portraitPages);
     }
 

@@ -60,6 +60,17 @@ Public Module RssModule
     End Sub
 
     ''' <summary>
+    ''' For the screens' routines that run under On Error Resume Next: when one of their statements
+    ''' failed, the error is shown under the caption and True is returned. With no error nothing shows.
+    ''' </summary>
+    Public Function SHOWERROR(ByVal CAPTION As String) As Boolean
+        If Err.Number = 0 Then Return False
+        MessageBox.Show(Err.Description, CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error, _
+            MessageBoxDefaultButton.Button1, MessageBoxOptions.RtlReading)
+        Return True
+    End Function
+
+    ''' <summary>
     ''' The amount in Arabic words in the country's currency. For "EGYPT" 1250.5 gives
     ''' "ألف ومائتان وخمسون جنيه مصري وخمسون قرش". Zero gives an empty text.
     ''' </summary>

@@ -98,7 +98,7 @@ Public Class frmBank1
         SqlConnection1.Close()
     End Sub
 
-    Private Sub SAVERECORD()
+    Private Function SAVERECORD() As Boolean
         On Error Resume Next
         Dim Temp1 As String = "INSERT INTO TBANKS1(A1, A2, A3, A4, A5, A6, A7, A8, A9, A10, A11, A12) VALUES " & _
          "    (@A1, @A2, @A3, @A4, @A5, @A6, @A7, @A8, @A9, @A10, @A11, @A12)"
@@ -125,7 +125,8 @@ Public Class frmBank1
         SqlConnection1.Open()
         Temp2.ExecuteNonQuery()
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
     Private Sub SEARCHUSERS()
         On Error Resume Next
         Dim SqlConnectionr As SqlConnection
@@ -178,7 +179,7 @@ Public Class frmBank1
         End With
 
     End Sub
-    Private Sub UPDATERECORD()
+    Private Function UPDATERECORD() As Boolean
         On Error Resume Next
         ' A1 is only the key here and is never changed. TEXT1 is disabled, so the code is not
         ' typed in by the user.
@@ -206,7 +207,8 @@ Public Class frmBank1
         SqlConnection1.Open()
         Temp1.ExecuteNonQuery()
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
 
 
     Private Sub TEXT2_KeyDown(ByVal Sender As Object, _
@@ -297,7 +299,7 @@ Public Class frmBank1
         Position_Count = BS.Count
         SEARCHUSERS()
         If Found Then Exit Sub
-        SAVERECORD()
+        If Not SAVERECORD() Then Exit Sub
         frmBank1_Load(sender, e)
         BS.Position = Position_Count + 1
         RecordCount()
@@ -309,7 +311,7 @@ Public Class frmBank1
         ' After the reload the same index is reselected. The update does not change A1, so the
         ' ORDER BY A1 order stays the same.
         Position_old = BS.Position
-        UPDATERECORD()
+        If Not UPDATERECORD() Then Exit Sub
         frmBank1_Load(sender, e)
         BS.Position = Position_old
         RecordCount()

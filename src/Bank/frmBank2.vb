@@ -119,7 +119,7 @@ Public Class frmBank2
 
     '-------------------------------- SAVE RECORD ------------------------------------
 
-    Private Sub SAVERECORD()
+    Private Function SAVERECORD() As Boolean
         On Error Resume Next
         Dim CommandString As String
         Dim MYcommand As SqlCommand
@@ -148,7 +148,8 @@ Public Class frmBank2
         SqlConnection1.Open()
         MYcommand.ExecuteNonQuery()
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
 
 
     '-------------------------- DISPLAY RECORD ----------------------------------------
@@ -177,7 +178,7 @@ Public Class frmBank2
     End Sub
 
     '----------------------------------- UPDATE RECORD -------------------------------
-    Private Sub UPDATERECORD()
+    Private Function UPDATERECORD() As Boolean
         On Error Resume Next
         Dim commandstring As String
         Dim mycommand As SqlCommand
@@ -208,7 +209,8 @@ Public Class frmBank2
         mycommand.ExecuteNonQuery()
 
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
     '---------------------------- DISPLAY TREE VIEW ------------------------------------
 
     Private Sub DISPLAYTREEVIEW()
@@ -290,7 +292,7 @@ Public Class frmBank2
         Static i As Integer
         ' The new key is MAX(B1) + 1, so ORDER BY B1 places the new row last after the reload.
         i = BS.Count
-        SAVERECORD()
+        If Not SAVERECORD() Then Exit Sub
         frmBank2_Load(sender, e)
         BS.Position = i + 1
         RecordCount()
@@ -303,7 +305,7 @@ Public Class frmBank2
         ' beforehand. The update never changes B1, so the same position still points at the edited
         ' row.
         D = BS.Position
-        UPDATERECORD()
+        If Not UPDATERECORD() Then Exit Sub
 
         frmBank2_Load(sender, e)
         BS.Position = D

@@ -117,7 +117,7 @@ Public Class frmBank3
 #End Region
 
 #Region "SAVERECORD"
-    Private Sub SAVERECORD()
+    Private Function SAVERECORD() As Boolean
         On Error Resume Next
         Dim Query As String
         Dim cmd As SqlClient.SqlCommand
@@ -144,7 +144,8 @@ Public Class frmBank3
         SqlConnection1.Open()
         cmd.ExecuteNonQuery()
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
 #End Region
 
 #Region "DISPLAY"
@@ -167,7 +168,7 @@ Public Class frmBank3
 #End Region
 
 #Region "UPDATE RECORD"
-    Private Sub UPDATERECORD()
+    Private Function UPDATERECORD() As Boolean
         On Error Resume Next
         Dim Query As String
         Dim cmd As SqlClient.SqlCommand
@@ -193,7 +194,8 @@ Public Class frmBank3
         SqlConnection1.Open()
         cmd.ExecuteNonQuery()
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
 #End Region
 
 #Region "DISPLAYTREEVIEW"
@@ -268,10 +270,9 @@ Public Class frmBank3
     Private Sub SAVEBUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SAVEBUTTON.Click
         On Error Resume Next
         x = BS.Count
-        SAVERECORD()
+        If Not SAVERECORD() Then Exit Sub
         ' The form is reloaded after the insert so the new row comes into the data set and the
-        ' tree. If the insert fails, On Error Resume Next skips the error and the reload still
-        ' runs.
+        ' tree. If the insert fails, the error is shown and the typed values stay, unsaved.
         frmBank3_Load(sender, e)
         BS.Position = x + 1
         RecordCount()
@@ -282,7 +283,7 @@ Public Class frmBank3
         On Error Resume Next
         ' The position is kept so the same record is shown again after the reload.
         z = BS.Position
-        UPDATERECORD()
+        If Not UPDATERECORD() Then Exit Sub
         frmBank3_Load(sender, e)
         BS.Position = z
         RecordCount()

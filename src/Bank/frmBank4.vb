@@ -96,7 +96,7 @@ Partial Public Class frmBank4
         TEXT1.Text = Val(ID) + 1
         SqlConnection1.Close()
     End Sub
-    Private Sub SAVERECORD()
+    Private Function SAVERECORD() As Boolean
         On Error Resume Next
         Dim QUERYSTRING As String
         Dim CMD As SqlCommand
@@ -109,7 +109,7 @@ Partial Public Class frmBank4
             .Connection = SqlConnection1
             ' The values are passed as text and converted to Int, DateTime and Float when the
             ' command runs. A blank or non-numeric field makes ExecuteNonQuery fail. The error is
-            ' swallowed and no row is written.
+            ' shown and no row is written.
             .Parameters.Add("@D1", SqlDbType.Int).Value = TEXT1.Text.Trim
             .Parameters.Add("@D2", SqlDbType.DateTime).Value = TEXT2.Text.Trim
             .Parameters.Add("@D3", SqlDbType.NVarChar).Value = TEXT3.Text.Trim
@@ -131,7 +131,8 @@ Partial Public Class frmBank4
         SqlConnection1.Open()
         RES = CMD.ExecuteNonQuery
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
     Private Sub DISPLAYRECORD()
         On Error Resume Next
         With Me
@@ -152,7 +153,7 @@ Partial Public Class frmBank4
             .TEXT15.Text = ds.Tables("TBANKS4").Rows(BS.Position)("D15").ToString
         End With
     End Sub
-    Private Sub UPDATERECORD()
+    Private Function UPDATERECORD() As Boolean
         On Error Resume Next
         Dim QUERYSTRING As String
         Dim CMD As SqlCommand
@@ -200,7 +201,8 @@ Partial Public Class frmBank4
         SqlConnection1.Open()
         RES = CMD.ExecuteNonQuery
         SqlConnection1.Close()
-    End Sub
+        Return Not SHOWERROR("لم يتم حفظ السجل")
+    End Function
     Private Sub DISPLAYTREEVIEW()
         On Error Resume Next
         Dim COUNTER As Integer
@@ -265,7 +267,7 @@ Partial Public Class frmBank4
         On Error Resume Next
         Dim X As Integer
         X = BS.Count
-        Call SAVERECORD()
+        If Not SAVERECORD() Then Exit Sub
         Call frmBank4_Load(sender, e)
         ' The reload orders rows by D1, so the new record, having the highest D1, comes last.
         ' Setting a position past the end clamps to the last row. With 10 rows, X is 10, 11 is set
@@ -278,7 +280,7 @@ Partial Public Class frmBank4
         On Error Resume Next
         Dim X As Integer
         X = BS.Position
-        Call UPDATERECORD()
+        If Not UPDATERECORD() Then Exit Sub
         Call frmBank4_Load(sender, e)
         ' The restored index still points at the same record, because the reload keeps the D1
         ' order.

@@ -86,6 +86,37 @@ Public Class ScreenTests
         Assert.Equal("3", Find("TEXT1").Text)
     End Sub
 
+    <Theory>
+    <InlineData(1, "A")>
+    <InlineData(2, "B")>
+    <InlineData(3, "C")>
+    <InlineData(4, "D")>
+    Public Sub ASaveWithoutAddRepeatsTheCodeAndIsRefusedAloudKeepingTheTyping(ByVal Number As Integer, ByVal Prefix As String)
+        Execute(String.Format("INSERT INTO TBANKS{0} ({1}1, {1}8) VALUES (1, 5)", Number, Prefix))
+        Dim Screen = OpenScreen(Of Form)(Login.Controls.Find("BANK" & Number & "BUTTON", True)(0))
+        Dim Find = Function(ControlName As String) Screen.Controls.Find(ControlName, True)(0)
+        Find("TEXT5").Text = "typed"
+        CType(Find("SAVEBUTTON"), Button).PerformClick()
+        Assert.Equal({"لم يتم حفظ السجل"}, Captions)
+        Assert.Equal("typed", Find("TEXT5").Text)
+        Assert.Equal(1, Query("SELECT * FROM TBANKS" & Number).Rows.Count)
+    End Sub
+
+    <Theory>
+    <InlineData(2, "B")>
+    <InlineData(3, "C")>
+    <InlineData(4, "D")>
+    Public Sub AnEditWithAnAmountThatIsNoNumberIsRefusedAloudKeepingTheTyping(ByVal Number As Integer, ByVal Prefix As String)
+        Execute(String.Format("INSERT INTO TBANKS{0} ({1}1, {1}8) VALUES (1, 5)", Number, Prefix))
+        Dim Screen = OpenScreen(Of Form)(Login.Controls.Find("BANK" & Number & "BUTTON", True)(0))
+        Dim Find = Function(ControlName As String) Screen.Controls.Find(ControlName, True)(0)
+        Find("TEXT8").Text = "خمسة"
+        CType(Find("EDITBUTTON"), Button).PerformClick()
+        Assert.Equal({"لم يتم حفظ السجل"}, Captions)
+        Assert.Equal("خمسة", Find("TEXT8").Text)
+        Assert.Equal(5.0, Query("SELECT " & Prefix & "8 FROM TBANKS" & Number).Rows(0)(0))
+    End Sub
+
     <Fact>
     Public Sub AccountsStoreDateAndAmountAndShowTheAmountInWords()
         Execute("INSERT INTO TBANKS1 (A1, A3) VALUES (1, 'أحمد علي')")

@@ -24,6 +24,7 @@ Public Class frmBank1
         SqlDataAdapter1 = New SqlDataAdapter(query, SqlConnection1)
         ds.Clear()
         SqlDataAdapter1.Fill(ds, "TBANKS1")
+        SHOWERROR("تعذر تحميل البيانات")
         BS.DataSource = ds
         BS.DataMember = "TBANKS1"
         SqlDataAdapter1.Dispose()

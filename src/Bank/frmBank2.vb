@@ -6,8 +6,8 @@ Public Class frmBank2
 
      '----------------------- LOAD THE FORM --------------------------------------------
     Private Sub frmBank2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Each failing statement is skipped and the next one runs. A failed Open or Fill still
-        ' goes on to bind and display whatever ds holds.
+        ' Each failing statement is skipped and the next one runs. A failed Open or Fill is shown
+        ' to the user, then the form still binds and displays whatever ds holds.
         On Error Resume Next
 
         SqlConnection1.ConnectionString = constring5
@@ -22,6 +22,7 @@ Public Class frmBank2
         ds.Clear()
         'TBANKS2 = NAME OF TABLE
         SqlDataAdapter1.Fill(ds, "TBANKS2")
+        SHOWERROR("تعذر تحميل البيانات")
         BS.DataSource = ds ' CONNECTION BETWEEN Bindingsource AND ds
         BS.DataMember = "TBANKS2" '  TABLE DATA
         SqlDataAdapter1.Dispose()

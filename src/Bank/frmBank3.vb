@@ -19,6 +19,7 @@ Public Class frmBank3
         ' delete, and rows would otherwise be added twice.
         ds.Clear()
         SqlDataAdapter1.Fill(ds, "TBANKS3")
+        SHOWERROR("تعذر تحميل البيانات")
         BS.DataSource = ds
         BS.DataMember = "TBANKS3"
         SqlDataAdapter1.Dispose()

@@ -16,6 +16,7 @@ Partial Public Class frmBank4
         ' from adding the rows a second time.
         ds.Clear()
         SqlDataAdapter1.Fill(ds, "TBANKS4")
+        SHOWERROR("تعذر تحميل البيانات")
         BS.DataSource = ds
         BS.DataMember = "TBANKS4"
         SqlDataAdapter1.Dispose()

@@ -143,8 +143,9 @@ WHERE '{0}' = '' OR c_Name LIKE '%{0}%'
                 FunCommon.RefreshColumns(this.grdList);
                 CommonAll.GridTools.BizCommon.StyleLoad(grdList, grdList.Tag.ToString());
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                MessageBox.Show(ex.Message);
             }
         }
 

@@ -80,6 +80,17 @@ public class PersonnelTests
     }
 
     [Fact]
+    public void AListThatCannotBeReadSaysWhy()
+    {
+        Ui.Sql("PaymentTest", "DROP TABLE B_Info_RY");
+        var list = Ui.Show(new Frm_RY_List());
+        // The list loads on Load and again on Shown, so each load says it.
+        Assert.NotEmpty(Ui.Messages);
+        Assert.All(Ui.Messages, message => Assert.Contains("B_Info_RY", message));
+        Assert.Empty(Ui.Field<DataGridView>(list, "grdList").Rows);
+    }
+
+    [Fact]
     public void AnEmptyNameSavesNothingAndSaysSo()
     {
         var list = Ui.Show(new Frm_RY_List());

@@ -19,12 +19,14 @@ namespace Bank
         {
             Form temp = new FrmPZ();
             temp.ShowDialog();
+            temp.Dispose();
         }
 
         void btnSZ_Click(object sender, EventArgs e)
         {
             Frm_RY_List temp = new Frm_RY_List();
             temp.ShowDialog();
+            temp.Dispose();
         }
     }
 }

@@ -4,14 +4,14 @@ class BankDB {
   const string connstr="Provider=Microsoft.Jet.OLEDB.4.0;Data Source=bankacc.mdb;User Id=admin;Password=;";
   const string selectstr="select * from Bank where AccNo=? and PIN=?";
   public int ReadBalance(string username,string pin){
-     OleDbConnection conn=new OleDbConnection(connstr);
+     using OleDbConnection conn=new OleDbConnection(connstr);
      OleDbCommand comm=new OleDbCommand(selectstr,conn);
      // OleDb binds parameters by position, not name, so these adds must follow the order of the ?
      // marks. A null becomes DBNull, which never compares equal, so no row matches and -1 results.
      comm.Parameters.AddWithValue("AccNo", (object)username ?? DBNull.Value);
      comm.Parameters.AddWithValue("PIN", (object)pin ?? DBNull.Value);
      conn.Open();
-     OleDbDataReader reader=comm.ExecuteReader();
+     using OleDbDataReader reader=comm.ExecuteReader();
      int balance=-1;
      // Only the first matching row is read.
      if(reader.Read ()) 

@@ -8,7 +8,7 @@ using Microsoft.Data.Sqlite;
 
 namespace System.Data.OleDb
 {
-    public class OleDbConnection
+    public class OleDbConnection : IDisposable
     {
         internal readonly SqliteConnection Inner;
 
@@ -25,6 +25,7 @@ namespace System.Data.OleDb
 
         public void Open() => Inner.Open();
         public void Close() => Inner.Close();
+        public void Dispose() => Close();
     }
 
     public class OleDbParameterCollection
@@ -58,12 +59,13 @@ namespace System.Data.OleDb
         }
     }
 
-    public class OleDbDataReader
+    public class OleDbDataReader : IDisposable
     {
         readonly SqliteDataReader inner;
         internal OleDbDataReader(SqliteDataReader inner) => this.inner = inner;
         public bool Read() => inner.Read();
         public object this[string name] => inner[name];
         public void Close() => inner.Close();
+        public void Dispose() => Close();
     }
 }

@@ -86,35 +86,26 @@ Public Class ScreenTests
         Assert.Equal("3", Find("TEXT1").Text)
     End Sub
 
+    ' A save without Add repeats the shown code; an edit of an amount that is no number.
     <Theory>
-    <InlineData(1, "A")>
-    <InlineData(2, "B")>
-    <InlineData(3, "C")>
-    <InlineData(4, "D")>
-    Public Sub ASaveWithoutAddRepeatsTheCodeAndIsRefusedAloudKeepingTheTyping(ByVal Number As Integer, ByVal Prefix As String)
+    <InlineData(1, "A", "TEXT5", "typed", "SAVEBUTTON")>
+    <InlineData(2, "B", "TEXT5", "typed", "SAVEBUTTON")>
+    <InlineData(3, "C", "TEXT5", "typed", "SAVEBUTTON")>
+    <InlineData(4, "D", "TEXT5", "typed", "SAVEBUTTON")>
+    <InlineData(2, "B", "TEXT8", "خمسة", "EDITBUTTON")>
+    <InlineData(3, "C", "TEXT8", "خمسة", "EDITBUTTON")>
+    <InlineData(4, "D", "TEXT8", "خمسة", "EDITBUTTON")>
+    Public Sub AFailedSaveOrEditIsToldAndKeepsTheTyping(ByVal Number As Integer, ByVal Prefix As String, ByVal Field As String, ByVal Value As String, ByVal Button As String)
         Execute(String.Format("INSERT INTO TBANKS{0} ({1}1, {1}8) VALUES (1, 5)", Number, Prefix))
         Dim Screen = OpenScreen(Of Form)(Login.Controls.Find("BANK" & Number & "BUTTON", True)(0))
         Dim Find = Function(ControlName As String) Screen.Controls.Find(ControlName, True)(0)
-        Find("TEXT5").Text = "typed"
-        CType(Find("SAVEBUTTON"), Button).PerformClick()
+        Find(Field).Text = Value
+        CType(Find(Button), Button).PerformClick()
         Assert.Equal({"لم يتم حفظ السجل"}, Captions)
-        Assert.Equal("typed", Find("TEXT5").Text)
-        Assert.Equal(1, Query("SELECT * FROM TBANKS" & Number).Rows.Count)
-    End Sub
-
-    <Theory>
-    <InlineData(2, "B")>
-    <InlineData(3, "C")>
-    <InlineData(4, "D")>
-    Public Sub AnEditWithAnAmountThatIsNoNumberIsRefusedAloudKeepingTheTyping(ByVal Number As Integer, ByVal Prefix As String)
-        Execute(String.Format("INSERT INTO TBANKS{0} ({1}1, {1}8) VALUES (1, 5)", Number, Prefix))
-        Dim Screen = OpenScreen(Of Form)(Login.Controls.Find("BANK" & Number & "BUTTON", True)(0))
-        Dim Find = Function(ControlName As String) Screen.Controls.Find(ControlName, True)(0)
-        Find("TEXT8").Text = "خمسة"
-        CType(Find("EDITBUTTON"), Button).PerformClick()
-        Assert.Equal({"لم يتم حفظ السجل"}, Captions)
-        Assert.Equal("خمسة", Find("TEXT8").Text)
-        Assert.Equal(5.0, Query("SELECT " & Prefix & "8 FROM TBANKS" & Number).Rows(0)(0))
+        Assert.Equal(Value, Find(Field).Text)
+        Dim Rows = Query("SELECT " & Prefix & "8 FROM TBANKS" & Number).Rows
+        Assert.Equal(1, Rows.Count)
+        Assert.Equal(5.0, CDbl(Rows(0)(0)))
     End Sub
 
     <Fact>

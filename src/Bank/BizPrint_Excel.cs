@@ -63,7 +63,7 @@ ORDER BY B.SerialNo", new SqlParameter("@DocNo", docNo), new SqlParameter("@Acco
         private static DataTable Fill(string sql, params SqlParameter[] parameters)
         {
             var table = new DataTable();
-            using (var adapter = new SqlDataAdapter(sql, xx.SqlData.x.ConnectionString))
+            using (var adapter = new SqlDataAdapter(sql, xx.SqlData.SqlHelper.ConnectionString))
             {
                 adapter.SelectCommand.Parameters.AddRange(parameters);
                 adapter.Fill(table);

@@ -189,9 +189,9 @@ ORDER BY A.DocNo,B.SerialNo
             // Single quotes in preparer and account text are doubled so the text stays inside its
             // LIKE literal. The dates are compared with DATEDIFF by day, so both range ends are
             // inclusive and any time of day is ignored.
-            sql = string.Format(sql, ctDate.m_dtBegin, ctDate.m_dtEnd,xx.O.x.ToInt(txtPZH1.CtValue), xx.O.x.ToInt(txtPZH2.CtValue), Convert.ToString(txtZDR.CtValue).Replace("'", "''"),Convert.ToString(txtKM.CtValue).Replace("'", "''"));
+            sql = string.Format(sql, ctDate.m_dtBegin, ctDate.m_dtEnd,xx.O.ObjectConvert.ToInt(txtPZH1.CtValue), xx.O.ObjectConvert.ToInt(txtPZH2.CtValue), Convert.ToString(txtZDR.CtValue).Replace("'", "''"),Convert.ToString(txtKM.CtValue).Replace("'", "''"));
 
-            this.DataSource = xx.SqlData.x.getds(sql).Tables[0];
+            this.DataSource = xx.SqlData.SqlHelper.getds(sql).Tables[0];
 
             // The old binding and rows are cleared before the new table is bound, so columns from
             // an earlier load do not linger.

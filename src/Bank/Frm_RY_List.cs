@@ -105,7 +105,7 @@ WHERE '{0}' = '' OR c_Name LIKE '%{0}%'
                     );
 
                 this.DataSource
-                    = xx.SqlData.x.getds(sql).Tables[0];
+                    = xx.SqlData.SqlHelper.getds(sql).Tables[0];
 
                 // Binding to DefaultView leaves DataSource as the table used for totals below.
                 this.grdList.DataSource = this.DataSource.DefaultView;
@@ -185,7 +185,7 @@ WHERE '{0}' = '' OR c_Name LIKE '%{0}%'
             // Converting ID to Int64 puts only a number into the statement and throws if ID is not
             // numeric.
             sql = string.Format(sql, Convert.ToInt64(dr_1["ID"]));
-            xx.SqlData.x.getno(sql);
+            xx.SqlData.SqlHelper.getno(sql);
             
             // The reload reapplies the current name filter.
             DataLoad();

@@ -32,7 +32,7 @@ namespace Bank
                 MessageBoxEx.Show("人员不能为空!");
                 return;
             }
-            using (var conn = new SqlConnection(xx.SqlData.x.ConnectionString))
+            using (var conn = new SqlConnection(xx.SqlData.SqlHelper.ConnectionString))
             using (var cmd = new SqlCommand("INSERT INTO B_Info_RY (c_Name, c_Code) VALUES (@c_Name, @c_Code)", conn))
             {
                 cmd.Parameters.AddWithValue("@c_Name", name);

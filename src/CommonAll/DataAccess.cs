@@ -6,7 +6,7 @@ using System.Data.SqlClient;
 namespace xx.SqlData
 {
     /// <summary>Runs SQL against the program's database, named in the program's settings.</summary>
-    public static class x
+    public static class SqlHelper
     {
         public static readonly string ConnectionString = ConfigurationManager.ConnectionStrings["Bank"].ConnectionString;
 
@@ -35,7 +35,7 @@ namespace xx.SqlData
 
 namespace xx.O
 {
-    public static class x
+    public static class ObjectConvert
     {
         /// <summary>The value as a whole number: 0 when it is empty or not a number.</summary>
         public static int ToInt(object value)
@@ -52,7 +52,7 @@ namespace CommonAll.DataDB
     {
         public static DataSet SQLSearch(string sql)
         {
-            return xx.SqlData.x.getds(sql);
+            return xx.SqlData.SqlHelper.getds(sql);
         }
     }
 }

@@ -34,7 +34,7 @@ public class FrameworkTests
     [InlineData("12a", 0)]
     public void ToIntIsZeroForEmptyOrNonNumbers(string value, int expected)
     {
-        Assert.Equal(expected, xx.O.x.ToInt(value));
+        Assert.Equal(expected, xx.O.ObjectConvert.ToInt(value));
     }
 
     [Fact]

@@ -61,7 +61,7 @@ public class PersonnelTests
         Ui.Click(list, "删除");
         Assert.Equal(new[] { "是否确认删除?", "操作完成!" }, Ui.Messages);
         Assert.Empty(Names(list));
-        Assert.Equal(1, (int)xx.SqlData.x.getds("SELECT COUNT(*) FROM B_Info_RY WHERE c_Name = '李四'").Tables[0].Rows[0][0]);
+        Assert.Equal(1, (int)xx.SqlData.SqlHelper.getds("SELECT COUNT(*) FROM B_Info_RY WHERE c_Name = '李四'").Tables[0].Rows[0][0]);
     }
 
     [Fact]

@@ -53,7 +53,7 @@ static class Ui
 
     public static int Sql(string database, string sql)
     {
-        var builder = new SqlConnectionStringBuilder(xx.SqlData.x.ConnectionString) { InitialCatalog = database };
+        var builder = new SqlConnectionStringBuilder(xx.SqlData.SqlHelper.ConnectionString) { InitialCatalog = database };
         using (var conn = new SqlConnection(builder.ConnectionString))
         {
             conn.Open();

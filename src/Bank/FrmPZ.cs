@@ -104,12 +104,12 @@ namespace Bank
             if(txtDCDZ.CtValue.ToString() == "")
             {
                 System.Windows.Forms.FolderBrowserDialog fbd = new FolderBrowserDialog();
-                System.Windows.Forms.DialogResult resutl = fbd.ShowDialog();
-                if(resutl == DialogResult.Cancel)
+                System.Windows.Forms.DialogResult result = fbd.ShowDialog();
+                if(result == DialogResult.Cancel)
                 {
                     return;
                 }
-                txtDCDZ.CtValue = fbd.SelectedPath.ToString();
+                txtDCDZ.CtValue = fbd.SelectedPath;
             }
 
             List<string> lstNO = new List<string>();

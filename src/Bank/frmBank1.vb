@@ -50,20 +50,20 @@ Public Class frmBank1
     ''' </summary>
     Private Sub RecordCount()
         On Error Resume Next
-        Dim Temp1 As Boolean = False
-        Dim Temp2 As Integer
-        Dim Temp5 As Boolean = False
-        Dim Temp3 As Integer = BS.Count
-        Temp2 = (BS.Position + 1)
-        RECORDSLABEL.Text = Temp2.ToString & " من " & Temp3.ToString
-        If BS.Position > 0 Then Temp1 = True
+        Dim PrevEnabled As Boolean = False
+        Dim Current As Integer
+        Dim NextEnabled As Boolean = False
+        Dim Total As Integer = BS.Count
+        Current = BS.Position + 1
+        RECORDSLABEL.Text = Current.ToString & " من " & Total.ToString
+        If BS.Position > 0 Then PrevEnabled = True
         ' Next and Last are tested against the table's row count, not BS.Count, so the two must
         ' stay equal. No filter can be set on BS.
-        If BS.Position < ds.Tables("TBANKS1").Rows.Count - 1 Then Temp5 = True
-        FIRSTBUTTON.Enabled = Temp1
-        PREVIOUSBUTTON.Enabled = Temp1
-        NEXTBUTTON.Enabled = Temp5
-        LASTBUTTON.Enabled = Temp5
+        If BS.Position < ds.Tables("TBANKS1").Rows.Count - 1 Then NextEnabled = True
+        FIRSTBUTTON.Enabled = PrevEnabled
+        PREVIOUSBUTTON.Enabled = PrevEnabled
+        NEXTBUTTON.Enabled = NextEnabled
+        LASTBUTTON.Enabled = NextEnabled
 
         Call DISPLAYRECORD()
 
@@ -79,32 +79,32 @@ Public Class frmBank1
    
     ''' <summary>
     ''' The next code is the highest A1 plus one, so 41 gives 42. On an empty table MAX returns
-    ''' NULL, the Integer assignment fails and is skipped, Temp5 stays 0, and the code becomes 1.
+    ''' NULL, the Integer assignment fails and is skipped, MaxCode stays 0, and the code becomes 1.
     ''' </summary>
     Private Sub MAXRECORD()
         On Error Resume Next
-        Dim Temp1 As String = "SELECT MAX(A1) FROM TBANKS1"
-        Dim Temp2 As SqlCommand = New SqlCommand
-        Dim Temp5 As Integer
-        With Temp2
+        Dim Query As String = "SELECT MAX(A1) FROM TBANKS1"
+        Dim Cmd As SqlCommand = New SqlCommand
+        Dim MaxCode As Integer
+        With Cmd
             .CommandType = CommandType.Text
             .Connection = SqlConnection1
             ' Open throws on a connection that is already open, so it is closed first.
             If SqlConnection1.State = ConnectionState.Open Then SqlConnection1.Close()
             SqlConnection1.Open()
-            .CommandText = Temp1
-            Temp5 = .ExecuteScalar()
+            .CommandText = Query
+            MaxCode = .ExecuteScalar()
         End With
-        TEXT1.Text = Val(Temp5) + 1
+        TEXT1.Text = Val(MaxCode) + 1
         SqlConnection1.Close()
     End Sub
 
     Private Function SAVERECORD() As Boolean
         On Error Resume Next
-        Dim Temp1 As String = "INSERT INTO TBANKS1(A1, A2, A3, A4, A5, A6, A7, A8, A9, A10, A11, A12) VALUES " & _
+        Dim Insert As String = "INSERT INTO TBANKS1(A1, A2, A3, A4, A5, A6, A7, A8, A9, A10, A11, A12) VALUES " & _
          "    (@A1, @A2, @A3, @A4, @A5, @A6, @A7, @A8, @A9, @A10, @A11, @A12)"
-        Dim Temp2 As SqlCommand = New SqlCommand
-        With Temp2
+        Dim Cmd As SqlCommand = New SqlCommand
+        With Cmd
             .CommandType = CommandType.Text
             .Connection = SqlConnection1
             .Parameters.Add("@A1", SqlDbType.Int).Value = TEXT1.Text.Trim
@@ -120,26 +120,26 @@ Public Class frmBank1
             .Parameters.Add("@A11", SqlDbType.NVarChar).Value = TEXT11.Text.Trim
             ' The check box is stored as 1 or 0.
             .Parameters.Add("@A12", SqlDbType.Int).Value = Convert.ToInt32(TEXT12.Checked)
-            .CommandText = Temp1
+            .CommandText = Insert
         End With
         If SqlConnection1.State = ConnectionState.Open Then SqlConnection1.Close()
         SqlConnection1.Open()
-        Temp2.ExecuteNonQuery()
+        Cmd.ExecuteNonQuery()
         SqlConnection1.Close()
         Return Not SHOWERROR("لم يتم حفظ السجل")
     End Function
     Private Sub SEARCHUSERS()
         On Error Resume Next
-        Dim SqlConnectionr As SqlConnection
-        SqlConnectionr = New SqlConnection(RssModule.constring5)
+        Dim SqlConnection2 As SqlConnection
+        SqlConnection2 = New SqlConnection(RssModule.constring5)
         Dim SqlDataAdapter2 As SqlDataAdapter
 
         ' Match is on the exact name in A3.
-        Dim Temp As String = "SELECT A3  FROM TBANKS1 WHERE (TBANKS1.A3)=@A3"
+        Dim Query As String = "SELECT A3  FROM TBANKS1 WHERE (TBANKS1.A3)=@A3"
         Dim ds2 As DataSet
         Found = False
         ds2 = New DataSet
-        SqlDataAdapter2 = New SqlDataAdapter(Temp, SqlConnectionr)
+        SqlDataAdapter2 = New SqlDataAdapter(Query, SqlConnection2)
         SqlDataAdapter2.SelectCommand.Parameters.AddWithValue("@A3", TEXT3.Text)
         ds2.Clear()
         SqlDataAdapter2.Fill(ds2, "TBANKS1")
@@ -152,7 +152,7 @@ Public Class frmBank1
             Exit Sub
         End If
         SqlDataAdapter2.Dispose()
-        SqlConnectionr.Close()
+        SqlConnection2.Close()
 
     End Sub
    
@@ -185,11 +185,11 @@ Public Class frmBank1
         ' A1 is only the key here and is never changed. TEXT1 is disabled, so the code is not
         ' typed in by the user.
         Dim update As String = " Update TBANKS1 SET  A2 = @A2, A3= @A3, A4 = @A4, A5 = @A5, A6 = @A6, A7 = @A7, A8 = @A8, A9= @A9, A10= @A10, A11 = @A11, A12 = @A12 WHERE A1 = @A1"
-        Dim Temp1 As SqlCommand = New SqlCommand
-        Temp1.CommandType = CommandType.Text
-        Temp1.Connection = SqlConnection1
+        Dim Cmd As SqlCommand = New SqlCommand
+        Cmd.CommandType = CommandType.Text
+        Cmd.Connection = SqlConnection1
 
-        With Temp1
+        With Cmd
             .Parameters.Add("@A1", SqlDbType.Int).Value = TEXT1.Text.Trim
             .Parameters.Add("@A2", SqlDbType.NVarChar).Value = TEXT2.Text.Trim
             .Parameters.Add("@A3", SqlDbType.NVarChar).Value = TEXT3.Text.Trim
@@ -203,10 +203,10 @@ Public Class frmBank1
             .Parameters.Add("@A11", SqlDbType.NVarChar).Value = TEXT11.Text.Trim
             .Parameters.Add("@A12", SqlDbType.Int).Value = Convert.ToInt32(TEXT12.Checked)
         End With
-        Temp1.CommandText = update
+        Cmd.CommandText = update
         If SqlConnection1.State = ConnectionState.Open Then SqlConnection1.Close()
         SqlConnection1.Open()
-        Temp1.ExecuteNonQuery()
+        Cmd.ExecuteNonQuery()
         SqlConnection1.Close()
         Return Not SHOWERROR("لم يتم حفظ السجل")
     End Function
@@ -230,11 +230,11 @@ Public Class frmBank1
 
         TreeView1.Nodes.Clear()
         ds.AcceptChanges()
-        Dim TEMP1 As Integer
-        For TEMP1 = 0 To ds.Tables("TBANKS1").Rows.Count - 1
+        Dim I As Integer
+        For I = 0 To ds.Tables("TBANKS1").Rows.Count - 1
             ' Node text must be the name, because AfterSelect looks the row up again by A3. Index
             ' 2 is the third column of SELECT *, so the column order counts.
-            TreeView1.Nodes.Add(ds.Tables("TBANKS1").Rows(TEMP1).Item(2).ToString)
+            TreeView1.Nodes.Add(ds.Tables("TBANKS1").Rows(I).Item(2).ToString)
         Next
 
     End Sub
@@ -243,10 +243,10 @@ Public Class frmBank1
         Dim Dataadapter1 As New SqlDataAdapter
         Dim sqlconnection2 As New SqlConnection
         On Error Resume Next
-        Dim test As String = "SELECT A1,A2,A3,A4,A5,A6,A7,A8,A9,A10,A11,A12 FROM TBANKS1 WHERE A3 = @A3"
+        Dim Query As String = "SELECT A1,A2,A3,A4,A5,A6,A7,A8,A9,A10,A11,A12 FROM TBANKS1 WHERE A3 = @A3"
         sqlconnection2 = New SqlConnection(RssModule.constring5)
         Dim ds2 As New DataSet
-        Dataadapter1 = New SqlDataAdapter(test, sqlconnection2)
+        Dataadapter1 = New SqlDataAdapter(Query, sqlconnection2)
         ' If two customers share a name, only the first match is used.
         Dataadapter1.SelectCommand.Parameters.AddWithValue("@A3", TreeView1.SelectedNode.Text)
         ds2.Clear()
@@ -259,7 +259,7 @@ Public Class frmBank1
     End Sub
     Private Sub FIRSTBUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FIRSTBUTTON.Click
         On Error Resume Next
-        BS.Position = Val("0")
+        BS.Position = 0
         RecordCount()
     End Sub
 

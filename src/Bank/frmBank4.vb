@@ -218,22 +218,22 @@ Partial Public Class frmBank4
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         On Error Resume Next
         Dim QUERYSTRING As String
-        Dim COMMAND As SqlDataAdapter
+        Dim ADAPTER As SqlDataAdapter
         Dim CN As SqlConnection
         Dim RESULTDS As DataSet
         QUERYSTRING = "SELECT  D1,D2,D3,D4,D5,D6,D7,D8,D9,D10,D11,D12,D13,D14,D15   FROM TBANKS4 WHERE D14 = @D14"
         CN = New SqlClient.SqlConnection(constring5)
         RESULTDS = New DataSet
-        COMMAND = New SqlClient.SqlDataAdapter(QUERYSTRING, CN)
+        ADAPTER = New SqlClient.SqlDataAdapter(QUERYSTRING, CN)
         ' When several records share this account, the first row returned is used. With no ORDER
         ' BY, which one that is is not fixed.
-        COMMAND.SelectCommand.Parameters.Add("@D14", SqlDbType.NVarChar).Value = TreeView1.SelectedNode.Text
+        ADAPTER.SelectCommand.Parameters.Add("@D14", SqlDbType.NVarChar).Value = TreeView1.SelectedNode.Text
         RESULTDS.Clear()
-        COMMAND.Fill(RESULTDS)
+        ADAPTER.Fill(RESULTDS)
         If RESULTDS.Tables(0).Rows.Count > 0 Then
             BS.Position = BS.Find("D1", RESULTDS.Tables(0).Rows(0)(0))
         End If
-        COMMAND.Dispose()
+        ADAPTER.Dispose()
         CN.Close()
     End Sub
     Private Sub FIRSTBUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FIRSTBUTTON.Click
